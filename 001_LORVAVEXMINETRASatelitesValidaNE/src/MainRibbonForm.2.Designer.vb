@@ -1,0 +1,69 @@
+Partial Class MainRibbonForm
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents RibbonControl As DevExpress.XtraBars.Ribbon.RibbonControl
+    Friend WithEvents RibbonStatusBar As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Friend WithEvents DefaultLookAndFeel1 As DevExpress.LookAndFeel.DefaultLookAndFeel
+    Friend WithEvents LargeImage As DevExpress.Utils.ImageCollection
+    Friend WithEvents rbbtnNueva As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnPendienteEmitir As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnPendienteEnvio As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnEmitidas As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnCanceladas As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnSatFile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnSalir1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnSalir2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnSalir As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents blblForma As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents blblVersion As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents SmallImageStatus As DevExpress.Utils.ImageCollection
+    Friend WithEvents blblUsuario As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents blblProyecto As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents ProcessesRibbonPage As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents ProcessesRibbonPageGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents PopupMenu1 As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents IVADetBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ChkVerificationBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ImportCFDBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents AddendaBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ReceivedInvoicesBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PendienteEnvioBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents CFDIFacturakBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ManagerBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PrefacturasFijasBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ImportBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ReselloBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RetencionesFormButton As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RetencionesEmitidasFormButton As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents rbbtnSalidaInventarios As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents DescargarCatalogosCfdi33BarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PagosEmitidasFormButton As DevExpress.XtraBars.BarButtonItem
+
+    Friend WithEvents ReconstruirPrefacturaBarButtonItem As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents AntPendXEmitBarButtonItem As DevExpress.XtraBars.BarButtonItem
+
+    Friend WithEvents BarSubItem2 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarSubItem3 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem4 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem5 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem7 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem8 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem9 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem10 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem6 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarSubItem11 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents ListadoCertificadoBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ListaSellosFoliosBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ListaFoliosSATBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ReglasImpresionBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ConfigGralValidaNetBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ConfigReciboNetBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents AsistConfigInicialValidanetBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents AsistConfigInicialRecibonetBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ImportacionExcelPrefacturasBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents FacturasCanceladasBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents FacturasRecibidasBButtonItm As DevExpress.XtraBars.BarButtonItem
+End Class
