@@ -2,7 +2,7 @@ Partial Class MainRibbonForm
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
 
     Friend WithEvents FacturasRecibidas2BButtonItm As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents InterfaseJalrozoBButtonItm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents InterfaseAlphamicrosBButtonItm As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents NuevaPrefacturaBButtonItm As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents SelectEsquemaImportDocumentBButtonItm As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents ConfigReglasImpresionBButtonItm As DevExpress.XtraBars.BarButtonItem

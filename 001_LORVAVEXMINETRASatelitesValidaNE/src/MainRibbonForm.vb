@@ -24,7 +24,7 @@ Partial Public Class MainRibbonForm
 
 #Region "Variables Privadas"
     '-- Variable que indica si se habilitan los eventos    
-    Private bEnableEvents As Boolean
+    Private bEnableEvents As Boolean = True
     ''' <summary>
     ''' The field starts as Nothing until it is assigned. Calling a String member on it before then
     ''' throws NullReferenceException.

@@ -343,3 +343,141 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
         End Function
     End Class
 End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
+    ''' <summary>
+    ''' A book of the master table.
+    ''' </summary>
+    Public Class CLS_Book
+        Public Function GetId(ByVal BookName As String) As Integer
+            Dim Id = SqlHelper.ExecuteScalar("SELECT Id FROM eBOOK_Maestra WHERE Name = @Name OR HeaderTable = @Name", CONFIG.SystemConnectionString, {"@Name"}, {BookName})
+            Return If(Id Is Nothing, 0, CInt(Id))
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Files attached to a field of a book's record.
+    ''' </summary>
+    Public Class CLS_FileFieldAttachmentBAL
+        Public Property ConnectionString As String
+
+        Public Function GetFileName(ByVal BookId As Integer, ByVal Section As String, ByVal Id As Integer, ByVal FieldName As String) As String
+            Throw New NotImplementedException("Facturas recibidas: vista previa")
+        End Function
+
+        Public Function UploadFile(ByVal BookId As Integer, ByVal Section As String, ByVal Id As Integer, ByVal FieldName As String, ByVal UserInitials As String, ByVal FileName As String) As Integer
+            Throw New NotImplementedException("Facturas recibidas: adjuntar PDF")
+        End Function
+    End Class
+
+    Public Class CLS_ReportBAL
+        Public Function GetReport(ByVal Name As String) As EntityObjects.CLS_ReportInfo
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+
+        Public Function GetRPTFilePath(ByVal Folder As String, ByVal ReportId As Integer) As String
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects
+    Public Class CLS_ReportInfo
+        Public Property Id As Integer
+        Public Property Name As String
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.DefaultBooks
+    Public Class CLS_CompaniaBAL
+        Public Function GetCompaniaInfo() As EntityObjects.DefaultBooks.CLS_CompaniaInfo
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+    End Class
+
+    Public Class CLS_SupplierBAL
+    End Class
+
+    Public Class EndUserSupplier
+        Public Function GetContactInfoByClaveSupplier(ByVal ClaveSupplier As Integer) As EntityObjects.DefaultBooks.CLS_ContactUserInfo
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.DefaultBooks
+    Public Class CLS_CompaniaInfo
+        Public Property RazonSocial As String
+        Public Property NombreComercial As String
+    End Class
+
+    Public Class CLS_ContactUserInfo
+        Public Property UserName As String
+        Public Property Password As String
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks
+    Public Class CLS_EmailTemplate
+        Public Function GetEmailTemplate(ByVal Name As String) As EntityObjects.InternalBooks.CLS_EmailTemplateInfo
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
+    Public Class CLS_EmailTemplateInfo
+        Public Property Id As Integer
+        Public Property Subject As String
+        Public Property Body As String
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.Estuder.BusinessLayer
+    Public Class CLS_ClientConfiguration
+        Public Function GetConfig() As EntityObjects.CLS_EstuderConfigurationInfo
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.Estuder.EntityObjects
+    Public Class CLS_EstuderConfigurationInfo
+        Public Property SmtpServer As String
+        Public Property SmtpPort As Integer
+        Public Property SmtpLogin As String
+        Public Property SmtpPass As String
+        Public Property SmtpSSL As Boolean
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.EntityObjects
+    Public Class CLS_ProjectInfo
+        Public Property Id As Integer
+        Public Property EbookServer As String
+        Public Property EbookUser As String
+        Public Property EbookPassword As String
+        Public Property EbookDatabase As String
+    End Class
+End Namespace
+
+Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
+    ''' <summary>
+    ''' Client of the maker's licence service. The service cannot be reached here: it always refuses.
+    ''' </summary>
+    Public Class CLS_LicenseServiceProxy
+        Public Function LicenseServiceActive() As Boolean
+            Throw New NotImplementedException("Facturas recibidas: Guardata")
+        End Function
+
+        Public Function GetProject(ByVal Id As Integer) As EntityObjects.CLS_ProjectInfo
+            Throw New NotImplementedException("Facturas recibidas: Guardata")
+        End Function
+    End Class
+
+    Public Class CLS_Project
+        Public Function GetProjectFromSys(ByVal Id As Integer) As EntityObjects.CLS_ProjectInfo
+            Throw New NotImplementedException("Facturas recibidas: Guardata")
+        End Function
+    End Class
+End Namespace

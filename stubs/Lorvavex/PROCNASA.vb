@@ -4,8 +4,8 @@
 Imports System.Text.RegularExpressions
 Imports MySqlConnector
 
-Namespace LORVAVEX.PROCNASA.[GLOBAL]
-    Public Module MOD_GLOBAL
+Namespace LORVAVEX.PROCNASA
+    Public Module [GLOBAL]
         Public CONFIG As BusinessLayer.CLS_Config99
         Public gUsuario As Classes.CLS_USUARIO
         Public SateliteProductName As String = ""
@@ -55,10 +55,14 @@ Namespace LORVAVEX.PROCNASA.Classes
     ''' <summary>
     ''' A user of the password table dbtabpass.
     ''' </summary>
+    Public Class CLS_ELEMENTO
+        Public Property Correo As String = ""
+    End Class
+
     Public Class CLS_USUARIO
+        Inherits CLS_ELEMENTO
         Public Property ID As Integer
         Public Property Nombre As String = ""
-        Public Property Correo As String = ""
         Public Property Login As String = ""
         Public Property Password As String = ""
         Public Property Iniciales As String = ""
@@ -278,5 +282,24 @@ Namespace LORVAVEX.PROCNASA.DataAccess
             Return Sql.Length
         End Function
 #End Region
+    End Class
+End Namespace
+
+Namespace LORVAVEX.PROCNASA.Classes
+    ''' <summary>
+    ''' A user's permissions, by index.
+    ''' </summary>
+    Public Class CLS_PERMISOS
+        Inherits List(Of Boolean)
+    End Class
+End Namespace
+
+Namespace LORVAVEX.PROCNASA.BusinessLayer
+    Public Class CLS_Email
+        Public Shared Function SendEmailMessage(ByVal Server As String, ByVal Port As Integer, ByVal Login As String, ByVal Password As String, ByVal From As String, ByVal DisplayName As String,
+                                                ByVal [To] As List(Of String), ByVal Subject As String, ByVal Body As String, ByVal IsHtml As Boolean, ByVal Notify As Boolean,
+                                                ByVal Attachments As List(Of String), ByVal SSL As Boolean) As Boolean
+            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+        End Function
     End Class
 End Namespace

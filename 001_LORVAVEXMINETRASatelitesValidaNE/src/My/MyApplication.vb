@@ -93,7 +93,7 @@ Partial Class MyApplication
                             For Each item In myListaDirectorios
                                 todoLosProcesos = IIf(todoLosProcesos = "", item.Split("-")(0), todoLosProcesos & "," & item.Split("-")(0))
                                 Dim myListaInfo As String() = item.Split("-")(1).Split(",")
-                                For Each data In myListaInfo
+                                For Each data As String In myListaInfo
                                     todosLosDirectorios = IIf(todosLosDirectorios = "", "'" & data & "'", todosLosDirectorios & ",'" & data & "'")
                                 Next
                             Next
