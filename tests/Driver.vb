@@ -48,6 +48,21 @@ Public Class Driver
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the form as the program does, runs the action on it with its dialogs answered in turn,
+    ''' closes it and returns what showed.
+    ''' </summary>
+    Public Shared Function WithForm(Of T As Form)(ByVal Form As T, ByVal Answers As String, ByVal Action As Action(Of T)) As String
+        Dim Lines As New List(Of String)
+        Using Answerer As New Driver(Answers.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries), AddressOf Lines.Add)
+            Form.Show()
+            Application.DoEvents()
+            Action(Form)
+            Form.Close()
+        End Using
+        Return String.Join(vbLf, Lines)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Ticker.Dispose()
     End Sub

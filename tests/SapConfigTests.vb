@@ -6,23 +6,6 @@
 Public Class SapConfigTests
 
 #Region "Helpers"
-    Private Lines As List(Of String)
-
-    ''' <summary>
-    ''' Opens the form, lets the action run with the dialogs answered in turn, and closes it.
-    ''' </summary>
-    Private Function WithForm(ByVal Answers As String, ByVal Action As Action(Of Forms.xFSAPConfig)) As Forms.xFSAPConfig
-        Lines = New List(Of String)
-        Dim Form As New Forms.xFSAPConfig
-        Using Answerer As New Driver(Answers.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries), AddressOf Lines.Add)
-            Form.Show()
-            Application.DoEvents()
-            Action(Form)
-            Form.Close()
-        End Using
-        Return Form
-    End Function
-
     Private Shared Function Boxes(ByVal Form As Forms.xFSAPConfig) As String()
         With Form
             Return { .TextEditUserName.Text, .TextEditPassword.Text, .TextEditClient.Text, .TextEditSystemId.Text, .TextEditAppServerHost.Text,
@@ -42,33 +25,33 @@ Public Class SapConfigTests
     <Test>
     Public Sub GuardarSavesTheTenValuesAndCancelSavesNothing()
         Dim Values = {"RFCUSER", "secreto", "300", "PRD", "sap.local", "00", "ES", "5", "SAPPRD", "ZVN_RECIBE"}
-        WithForm("OK|OK", Sub(f)
-                              Fill(f, Values)
-                              f.BarButtonItemGuardar.PerformClick()
-                          End Sub)
-        StringAssert.Contains("Configuración se guardo satisfactoriamente.", String.Join(vbLf, Lines))
+        StringAssert.Contains("Configuración se guardo satisfactoriamente.", Driver.WithForm(New Forms.xFSAPConfig, "OK|OK", Sub(f)
+                                                                                                                                   Fill(f, Values)
+                                                                                                                                   f.BarButtonItemGuardar.PerformClick()
+                                                                                                                               End Sub))
 
         Dim Reopened As String() = Nothing
-        WithForm("Cancel", Sub(f)
+        Driver.WithForm(New Forms.xFSAPConfig, "Cancel", Sub(f)
                                Reopened = Boxes(f)
                                f.TextEditClient.Text = "999"
                                f.BarButtonItemGuardar.PerformClick()
                            End Sub)
         Assert.That(Reopened, [Is].EqualTo(Values))
-        Assert.That(Boxes(WithForm("", Sub(f) Assert.That(f.FormNameBarStaticItem.Caption, [Is].EqualTo(f.Name))))(2), [Is].EqualTo("300"))
+        Dim Third As New Forms.xFSAPConfig
+        Driver.WithForm(Third, "", Sub(f) Assert.That(f.FormNameBarStaticItem.Caption, [Is].EqualTo(f.Name)))
+        Assert.That(Boxes(Third)(2), [Is].EqualTo("300"))
         Assert.That(New BusinessLayer.CLS_SAPConfiguration_BAL().GetEntityObject(1).SAP_METHOD, [Is].EqualTo("ZVN_RECIBE"))
     End Sub
 
     <Test>
     Public Sub TestConnectionPingsTheDestinationBuiltFromTheBoxes()
-        WithForm("OK|OK", Sub(f)
+        Dim Output = Driver.WithForm(New Forms.xFSAPConfig, "OK|OK", Sub(f)
                               Fill(f, {"RFCUSER", "secreto", "300", "PRD", "sap.local", "00", "ES", "5", "SAPPRD", "ZVN_RECIBE"})
                               f.SimpleButton1.PerformClick()
                               f.TextEditAppServerHost.Text = ""
                               f.ServerSAPTextEdit.Text = "SAPQAS"
                               f.SimpleButton1.PerformClick()
                           End Sub)
-        Dim Output = String.Join(vbLf, Lines)
 
         StringAssert.Contains("Conexión exitosa a : SAPPRD", Output)
         StringAssert.Contains("Destination SAPQAS: parameter ASHOST is missing", Output)
