@@ -33,8 +33,8 @@ Public Class AccessControlTests
     Public Sub UserListShowsTheUsersWithTheirBossForAnAdministratorOnly()
         Dim List As New Forms.XVAC100010
         Driver.WithForm(List, "", Sub(f)
-                                      Assert.That(Column(f.GridViewGeneral, "NOMBREPW"), [Is].EqualTo({"Administrador", "Juan Perez", "Maria Lopez"}))
-                                      Assert.That(Column(f.GridViewGeneral, "jefe"), [Is].EqualTo({"Admin", "Administrador", "Maria Lopez"}))
+                                      Assert.That(Column(f.GridViewGeneral, "NOMBREPW"), [Is].EqualTo({"Administrador", "Juan Perez", "Maria Lopez", "Sistemas"}))
+                                      Assert.That(Column(f.GridViewGeneral, "jefe"), [Is].EqualTo({"Admin", "Administrador", "Administrador", "Maria Lopez"}))
                                       f.BarButtonItemSearch.PerformClick()
                                       Assert.That(f.GridViewGeneral.IsFindPanelVisible, [Is].True)
                                       f.BarButtonItemSearch.PerformClick()
@@ -63,7 +63,7 @@ Public Class AccessControlTests
     <Test>
     Public Sub PermissionsAreSavedInOneTransactionAndComeBackTicked()
         Dim Saved = Driver.WithForm(Permissions("maria", False), "OK", Sub(f)
-                                                                          Assert.That(Column(f.GridViewAsignarCorreo, "NOMBREPW"), [Is].EqualTo({"Administrador", "Juan Perez"}))
+                                                                          Assert.That(Column(f.GridViewAsignarCorreo, "NOMBREPW"), [Is].EqualTo({"Administrador", "Juan Perez", "Sistemas"}))
                                                                           Assert.That(f.GridViewProveedor.RowCount, [Is].EqualTo(3))
                                                                           f.GridViewAsignarCorreo.ClearSelection()
                                                                           f.GridViewProveedor.ClearSelection()

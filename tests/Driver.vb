@@ -3,7 +3,8 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the program's dialogs as a person would, from a System.Windows.Forms.Timer: writes each
 ''' form that shows ("[FORM] title | text | status bar") and answers the modal ones in turn from a
-''' list ("login:user:password", a button's text such as "Yes", "No", "OK", or "close").
+''' list ("login:user:password", a button's text such as "Yes", "No", "OK", "close", or
+''' "fill:Control=text:Button" to type into a box and press a button).
 ''' Run as "mono tests.exe [program arguments]" it starts ValidaNET in this process with the list
 ''' in VALIDANET_ANSWERS (separated by "|"), so that the program's End ends only this process.
 ''' </summary>
@@ -12,7 +13,9 @@ Public Class Driver
     Private ReadOnly Answers As Queue(Of String)
     Private ReadOnly Seen As New HashSet(Of Form)
     Private ReadOnly Known As New List(Of Form)
-    Private ReadOnly Answered As New HashSet(Of Form)
+    Private Busy As Boolean
+    Private Pending_ As Form
+    Private PendingSince As Date
     Private ReadOnly Output As Action(Of String)
     Private WithEvents Ticker As New Timer With {.Interval = 50}
 
@@ -36,15 +39,27 @@ Public Class Driver
         For Each Shown In Known.ToList
             If Not Shown.Visible Then
                 Seen.Remove(Shown)
-                Answered.Remove(Shown)
             ElseIf Seen.Add(Shown) Then
                 Output(String.Format("[FORM] {0} {1} | {2} | {3}", Shown.Name, Shown.Text, TextOf(Shown), StatusOf()))
             End If
         Next
-        Dim Pending = Known.LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not Answered.Contains(f))
-        If Pending IsNot Nothing AndAlso Answers.Count > 0 AndAlso Answer(Pending, Answers.Peek()) Then
-            Answers.Dequeue()
-            Answered.Add(Pending)
+        Dim Pending = Known.LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If Pending IsNot Pending_ Then Pending_ = Pending : PendingSince = Now
+        If Not Busy AndAlso Pending IsNot Nothing AndAlso Pending.GetType.Name = "MessageBoxForm" AndAlso Now > PendingSince.AddSeconds(10) Then
+            ' A message nobody expected: the test goes on, and the message is in what showed.
+            Output("[UNANSWERED] " & TextOf(Pending))
+            Pending.Close()
+        ElseIf Not Busy AndAlso Pending IsNot Nothing AndAlso Answers.Count > 0 Then
+            Dim Act = Answer(Pending, Answers.Peek())
+            If Act IsNot Nothing Then
+                Answers.Dequeue()
+                Busy = True
+                ' Answered after this tick, so that a dialog the answer opens is answered in turn.
+                Pending.BeginInvoke(Sub()
+                                        Busy = False
+                                        Act()
+                                    End Sub)
+            End If
         End If
     End Sub
 
@@ -56,6 +71,11 @@ Public Class Driver
         Dim Lines As New List(Of String)
         Using Answerer As New Driver(Answers.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries), AddressOf Lines.Add)
             Form.Show()
+            Dim Until = Now.AddSeconds(3)
+            Do
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop Until Form.ActiveForm Is Form OrElse Not Form.Visible OrElse Now > Until
             Application.DoEvents()
             Action(Form)
             Form.Close()
@@ -68,24 +88,31 @@ Public Class Driver
     End Sub
 
     ''' <summary>
-    ''' Answers the dialog when the answer fits it (its button, its sign-in boxes); False otherwise.
+    ''' How to answer the dialog when the answer fits it (its button, its sign-in boxes); Nothing otherwise.
     ''' </summary>
-    Private Shared Function Answer(ByVal Dialog As Form, ByVal Answer_ As String) As Boolean
+    Private Shared Function Answer(ByVal Dialog As Form, ByVal Answer_ As String) As Action
         Dim Parts = Answer_.Split(":"c)
         Dim Boxes = Controls(Dialog).OfType(Of TextBox).ToList
-        Dim Button = Controls(Dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text = If(Parts(0) = "login", "Aceptar", Answer_))
+        Dim Button = Controls(Dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text = If(Parts(0) = "login", "Aceptar", If(Parts(0) = "fill", Parts.Last, Answer_)))
+        Dim Act As Action
         If Parts(0) = "close" Then
-            Dialog.Close()
+            Act = AddressOf Dialog.Close
+        ElseIf Parts(0) = "fill" AndAlso Button IsNot Nothing Then
+            Dim Target = Parts(1).Split("="c)
+            Act = Sub()
+                      Controls(Dialog).First(Function(c) c.Name = Target(0)).Text = Target(1)
+                      Button.PerformClick()
+                  End Sub
         ElseIf Parts(0) = "login" AndAlso Button IsNot Nothing AndAlso Boxes.Count = 2 Then
-            Boxes.First(Function(t) t.Name = "LoginTextBox").Text = Parts(1)
-            Boxes.First(Function(t) t.Name = "PasswordTextBox").Text = Parts(2)
-            Button.PerformClick()
-        ElseIf Parts(0) <> "login" AndAlso Button IsNot Nothing Then
-            Button.PerformClick()
-        Else
-            Return False
+            Act = Sub()
+                      Boxes.First(Function(t) t.Name = "LoginTextBox").Text = Parts(1)
+                      Boxes.First(Function(t) t.Name = "PasswordTextBox").Text = Parts(2)
+                      Button.PerformClick()
+                  End Sub
+        ElseIf Parts(0) <> "login" AndAlso Parts(0) <> "fill" AndAlso Button IsNot Nothing Then
+            Act = AddressOf Button.PerformClick
         End If
-        Return True
+        Return Act
     End Function
 
     Private Shared Function Controls(ByVal Parent As Control) As IEnumerable(Of Control)

@@ -17,7 +17,8 @@ Public Class RibbonTests
     Public Sub RibbonButtonsOpenTheirForms()
         StringAssert.Contains("[FORM] xFSAPConfig ", ClickRibbon(Function(m) m.BarButtonItem9, "close"))
         StringAssert.Contains("[FORM] XVAC100010 ", ClickRibbon(Function(m) m.BarButtonItemUsuarioControl, "close"))
-        StringAssert.Contains("[FORM] ReceivedInvoicesForm ", ClickRibbon(Function(m) m.BarButtonItemFacturasRecib, "OK|close"))
+        Call New BusinessLayer.CLS_AccessControl_BAL().Save(New EntityObjects.CLS_AccessControl_Info With {.IdUser = 1, .NameUser = "Administrador"})
+        StringAssert.Contains("[FORM] ReceivedInvoicesForm ", ClickRibbon(Function(m) m.BarButtonItemFacturasRecib, "close"))
     End Sub
 
     <Test>

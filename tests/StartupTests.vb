@@ -38,7 +38,7 @@ Public Class StartupTests
     End Function
 
     Private Shared Function BookCount() As Integer
-        Return CInt(SqlHelper.ExecuteScalar("SELECT COUNT(*) FROM eBOOK_Maestra", CONFIG.SystemConnectionString))
+        Return CInt(SqlHelper.ExecuteScalar("SELECT COUNT(*) FROM eBOOK_Maestra WHERE AssemblyName = 'ValidaNET'", CONFIG.SystemConnectionString))
     End Function
 #End Region
 

@@ -236,8 +236,9 @@ Public Class UserPermissionForm
                 For index = 0 To AsignarCliente.Length - 1
                     Dim select_ As Integer = AsignarCliente(index)
                     Dim AsignarClienteInfo As New EntityObjects.CLS_AsignarCliente_Info
-                    ' Supplier assignments store only the e-mail. Loading them back locates the
-                    ' first grid row with that address.
+                    ' Supplier assignments store the supplier's id, read back by the invoices' access
+                    ' control, and its e-mail. Loading them back locates the first grid row with that address.
+                    AsignarClienteInfo.IdCliente = CInt(GridViewProveedor.GetDataRow(select_)("IdCliente"))
                     AsignarClienteInfo.Email = CStr(GridViewProveedor.GetDataRow(select_)("Email"))
                     AsignarClienteInfo.IdAccessControl = iddAccessControl
                     AsignarClienteBAL.Save(AsignarClienteInfo)

@@ -1,5 +1,10 @@
 ' Stand-in of the maker's Facturak library (received-invoices book, CFDI import, previews, exports),
-' written from the program's callers.
+' written from the program's callers, doing the work on the stand-in database.
+Imports System.Xml.Linq
+Imports LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
+Imports LORVAVEX.PROCNASA.[GLOBAL]
+Imports LORVAVEX.PROCNASA.DataAccess
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.AssemblyStructures
     ''' <summary>
     ''' The Facturak add-on, by the name its licence is checked under.
@@ -84,11 +89,63 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak
     ''' </summary>
     Public Class ClS_EstatusPagadoBAL
         Public Function GetEstadosPagado() As DataTable
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Return SqlHelper.ExecuteDatatable("SELECT num_doc, Nombre FROM eFact_EstatusPagado ORDER BY num_doc", CONFIG.SystemConnectionString)
         End Function
 
         Public Function GetEstado(ByVal Id As Integer) As String
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Return If(SqlHelper.ExecuteScalar("SELECT Nombre FROM eFact_EstatusPagado WHERE num_doc = @Id", CONFIG.SystemConnectionString, {"@Id"}, {Id}), "").ToString
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Reads a CFDI 3.3 or 4.0 (with its payment complement, if any).
+    ''' </summary>
+    Friend Class CLS_CFDI
+        Public Property Comprobante As New CLS_ComprobanteInfo
+        Public Property TipoDeComprobante As String
+        Public Property Descuento As Decimal
+        Public Property IvaRetenido As Decimal
+        Public Property IsrRetenido As Decimal
+        ''' <summary>
+        ''' Paid invoices of a payment complement: UUID, payment date, amount.
+        ''' </summary>
+        Public Property Pagos As New List(Of Tuple(Of String, Date, Decimal))
+
+        Public Shared Function Read(ByVal Xml As String) As CLS_CFDI
+            Dim Doc = XDocument.Parse(Xml)
+            Dim Root = Doc.Root
+            If Root.Name.LocalName <> "Comprobante" OrElse Not Root.Name.NamespaceName.StartsWith("http://www.sat.gob.mx/cfd/") Then Throw New Exception("El archivo no es un CFDI.")
+            Dim Attr = Function(e As XElement, n As String) If(e Is Nothing OrElse e.Attribute(n) Is Nothing, "", e.Attribute(n).Value)
+            Dim Amount = Function(v As String) If(v = "", 0D, Decimal.Parse(v, Globalization.CultureInfo.InvariantCulture))
+            Dim Child = Function(n As String) Root.Elements().FirstOrDefault(Function(e) e.Name.LocalName = n)
+            Dim Timbre = Root.Descendants().FirstOrDefault(Function(e) e.Name.LocalName = "TimbreFiscalDigital")
+            If Timbre Is Nothing Then Throw New Exception("El CFDI no tiene timbre fiscal digital.")
+            Dim Cfdi As New CLS_CFDI With {.TipoDeComprobante = Attr(Root, "TipoDeComprobante"), .Descuento = Amount(Attr(Root, "Descuento"))}
+            Dim Impuestos = Child("Impuestos")
+            Cfdi.IvaRetenido = Amount(Attr(Impuestos, "TotalImpuestosRetenidos"))
+            With Cfdi.Comprobante
+                .UUID = Attr(Timbre, "UUID").ToUpper
+                .Version = Attr(Root, "Version")
+                .FolioSeries = If(Cfdi.TipoDeComprobante = "P", "PAG", Attr(Root, "Serie"))
+                .FolioNumber = Attr(Root, "Folio")
+                .InvoiceDate = Date.Parse(Attr(Root, "Fecha"), Globalization.CultureInfo.InvariantCulture)
+                .SubTotal = Amount(Attr(Root, "SubTotal"))
+                .Total = Amount(Attr(Root, "Total"))
+                .IVA = Amount(Attr(Impuestos, "TotalImpuestosTrasladados"))
+                .Moneda = Attr(Root, "Moneda")
+                .MetodoDePago = Attr(Root, "MetodoPago")
+                .EmisorRFC = Attr(Child("Emisor"), "Rfc")
+                .EmisorName = Attr(Child("Emisor"), "Nombre")
+                .ReceptorRfc = Attr(Child("Receptor"), "Rfc")
+                .ReceptorName = Attr(Child("Receptor"), "Nombre")
+                .CFDXML = Xml
+            End With
+            For Each Pago In Root.Descendants().Where(Function(e) e.Name.LocalName = "Pago")
+                For Each Docto In Pago.Elements().Where(Function(e) e.Name.LocalName = "DoctoRelacionado")
+                    Cfdi.Pagos.Add(Tuple.Create(Attr(Docto, "IdDocumento").ToUpper, Date.Parse(Attr(Pago, "FechaPago"), Globalization.CultureInfo.InvariantCulture), Amount(Attr(Docto, "ImpPagado"))))
+                Next
+            Next
+            Return Cfdi
         End Function
     End Class
 End Namespace
@@ -111,12 +168,32 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
             Throw New NotImplementedException("Facturas recibidas")
         End Function
 
+        ''' <summary>
+        ''' The month's invoices with their paid status; HasAttachment also counts the documents of the
+        ''' scanning add-on (Digital_Documentos) for the invoice's emitter and folio.
+        ''' </summary>
         Public Function GetComprobantesTableEx1(ByVal BookName As String, ByVal Year As Integer, ByVal Month As Integer) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: buscar")
+            Dim Table = New CLS_MAESTRA With {.ConnectionString = Connection()}.GetHeaderTableName(BookName)
+            Dim Documents = New CLS_MAESTRA With {.ConnectionString = Connection()}.GetHeaderTableName("Digital_Documentos")
+            Dim Scanned = If(Documents = "", "0", String.Format("EXISTS (SELECT 1 FROM {0} D WHERE D.NUM_DOC > 0 AND D.ClavePropietario = A.EmisorRFC AND D.ClavePadre = 'FactRecibidas' AND D.NoControl = A.FolioNumber)", Documents))
+            Return SqlHelper.ExecuteDatatable(String.Format("SELECT A.NUM_DOC, A.CVE_BLOQ, A.CVE_BLOQ AS BookId, A.FHA_ALTA, A.USUARIO, A.UUID, A.Version, A.FolioSeries, A.FolioNumber, " &
+                "A.EmisorRFC, A.EmisorName, A.EmisorClave, A.InvoiceDate, A.SubTotal, A.Descuento, A.IVA, A.IvaRetenido, A.IsrRetenido, A.Total, A.Moneda, A.Paridad, " &
+                "A.Total_MonExt, A.MetodoDePago, A.Departamento, A.IsCancelled, A.IsCancelledSAT, A.IsInGuardata, A.IsCancelledInGuardata, A.EstadoPagado, A.IsProgramado, " &
+                "A.IsPaid, E.Nombre, A.Referencia, A.Respuesta, A.Mensaje, A.User_Id, A.cliente_id, A.Email, A.AgrupacionId, dbo.fBit(A.HasAttachment OR {1}) AS HasAttachment " &
+                "FROM {0} A LEFT JOIN eFact_EstatusPagado E ON E.num_doc = A.EstadoPagado " &
+                "WHERE A.NUM_DOC > 0 AND YEAR(A.InvoiceDate) = @Year AND MONTH(A.InvoiceDate) = @Month ORDER BY A.InvoiceDate, A.NUM_DOC", Table, Scanned),
+                Connection(), {"@Year", "@Month"}, {Year, Month})
         End Function
 
+        ''' <summary>
+        ''' The given columns of the table's rows that meet the filter (an SQL condition of the caller).
+        ''' </summary>
         Public Function GetDBTable(ByVal TableName As String, ByVal Columns As String, ByVal Filter As String) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: buscar")
+            Return SqlHelper.ExecuteDatatable(String.Format("SELECT {0} FROM {1} WHERE {2}", Columns, TableName, Filter), Connection())
+        End Function
+
+        Private Function Connection() As String
+            Return If(String.IsNullOrEmpty(ConnectionString), CONFIG.SystemConnectionString, ConnectionString)
         End Function
 
         Public Function PagaComprobante(ByVal Comprobante As CLS_ComprobanteInfo) As Integer
@@ -195,28 +272,51 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
     End Class
 
     Public Class CLS_GeneralConfigBAL
+        ''' <summary>
+        ''' The configuration row (eFact_GeneralConfig), or Nothing.
+        ''' </summary>
         Public Function LoadGeneralConfiguracion() As CoreFoundation.eBOOK.EntityObjects.Facturak.CLS_GeneralConfigInfo
-            Throw New NotImplementedException("Facturas recibidas")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT * FROM eFact_GeneralConfig ORDER BY Id LIMIT 1", CONFIG.SystemConnectionString)
+            If dt.Rows.Count = 0 Then Return Nothing
+            Dim r = dt.Rows(0)
+            Return New CoreFoundation.eBOOK.EntityObjects.Facturak.CLS_GeneralConfigInfo With {.Id = CInt(r("Id")), .IdGuardataProject = CInt(r("IdGuardataProject")),
+                .IsDigitalizadorValidaNET = CBool(r("IsDigitalizadorValidaNET")), .IsAutomaticSending2Guardata = CBool(r("IsAutomaticSending2Guardata"))}
         End Function
     End Class
 
     Public Class CLS_UsuarioAgrupacion_BAL
         Public Function getGroupByUser(ByVal Login As String) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: buscar")
+            Return SqlHelper.ExecuteDatatable("SELECT IdAgrupacion FROM eFact_UsuarioAgrupacion WHERE Login = @Login", CONFIG.SystemConnectionString, {"@Login"}, {Login})
         End Function
     End Class
 
     Public Class CLS_PermissionBAL
+        ''' <summary>
+        ''' The signed-in user's permissions (see paid status, cancel, validate against SAT), or Nothing.
+        ''' </summary>
         Public Function GetUserPermissionsOverValidaNET() As PROCNASA.Classes.CLS_PERMISOS
-            Throw New NotImplementedException("Facturas recibidas")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT VerEstatusPagado, Cancelar, ValidarSAT FROM eFact_PermisosValidaNET WHERE IdUsuario = @Id", CONFIG.SystemConnectionString, {"@Id"}, {gUsuario.ID})
+            If dt.Rows.Count = 0 Then Return Nothing
+            Dim Permisos As New PROCNASA.Classes.CLS_PERMISOS
+            Permisos.AddRange(dt.Rows(0).ItemArray.Select(Function(v) CBool(v)))
+            Return Permisos
         End Function
     End Class
 End Namespace
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Complementos
     Public Class CLS_RecepcionPagosBAL
+        ''' <summary>
+        ''' The payments of the invoices listed as 'uuid1','uuid2'…; an empty table without columns
+        ''' when none is listed.
+        ''' </summary>
         Public Function GetComprobantesByUUIDs(ByVal UUIDs As String, ByVal Direction As CLS_ComprobanteInfo.eCFDDirection) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: buscar")
+            Dim List = UUIDs.Split(","c).Select(Function(u) u.Trim.Trim("'"c)).Where(Function(u) u <> "").ToArray
+            If List.Length = 0 Then Return New DataTable
+            Dim Names = List.Select(Function(u, i) "@u" & i).ToArray
+            Return SqlHelper.ExecuteDatatable("SELECT R.UUID, R.PUUID, R.PFecha, R.PImporte, P.FolioSeries, P.FolioNumber, P.IsCancelled, P.CVE_BLOQ AS PBookId, P.NUM_DOC AS PId, P.InvoiceDate AS TFecha " &
+                "FROM eFact_RecepcionPagos R JOIN eFact_ReceivedCFD P ON P.UUID = R.PUUID AND P.NUM_DOC > 0 WHERE R.UUID IN (" & String.Join(", ", Names) & ") ORDER BY R.PFecha",
+                CONFIG.SystemConnectionString, Names, List)
         End Function
     End Class
 End Namespace
@@ -224,6 +324,52 @@ End Namespace
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Interfaces
     Public Class CLS_ImportCFDBAL
         Public Property ImportCFDXMLTable As DataTable
+
+        ''' <summary>
+        ''' Reads a CFDI file and stores it in the received-invoices book (a payment complement also
+        ''' stores the invoices it pays); every file read is written to the import history. Throws
+        ''' with the reason when the file is not stored.
+        ''' </summary>
+        Public Function ImportFile(ByVal FileName As String) As CLS_ComprobanteInfo
+            Dim Cfdi As CLS_CFDI = Nothing
+            Try
+                Cfdi = CLS_CFDI.Read(IO.File.ReadAllText(FileName))
+                Dim c = Cfdi.Comprobante
+                If SqlHelper.ExecuteScalar("SELECT NUM_DOC FROM eFact_ReceivedCFD WHERE NUM_DOC > 0 AND UUID = @UUID", CONFIG.SystemConnectionString, {"@UUID"}, {c.UUID}) IsNot Nothing Then
+                    Throw New Exception(String.Format("El comprobante {0} ya fue importado.", c.UUID))
+                End If
+                Dim Supplier = SqlHelper.ExecuteDatatable("SELECT IdCliente, Email FROM Proveedores WHERE RFC = @RFC", CONFIG.SystemConnectionString, {"@RFC"}, {c.EmisorRFC})
+                Dim Text = Function(n As String, v As String) New CLS_FieldValues(n, v, ModEnums.FieldType.Text)
+                Dim Number = Function(n As String, v As Decimal) New CLS_FieldValues(n, v.ToString(Globalization.CultureInfo.InvariantCulture), ModEnums.FieldType.TextNumber)
+                Dim Fields As New List(Of CLS_FieldValues) From {Text("UUID", c.UUID), Text("Version", c.Version), Text("TipoDeComprobante", Cfdi.TipoDeComprobante),
+                    Text("FolioSeries", c.FolioSeries), Text("FolioNumber", c.FolioNumber), Text("EmisorRFC", c.EmisorRFC), Text("EmisorName", c.EmisorName),
+                    Text("ReceptorRfc", c.ReceptorRfc), Text("ReceptorName", c.ReceptorName), Text("InvoiceDate", c.InvoiceDate.ToString("yyyy-MM-dd HH:mm:ss")),
+                    Number("SubTotal", c.SubTotal), Number("Descuento", Cfdi.Descuento), Number("IVA", c.IVA), Number("IvaRetenido", Cfdi.IvaRetenido),
+                    Number("Total", c.Total), Text("Moneda", c.Moneda), Text("MetodoDePago", c.MetodoDePago), Text("CFDXML", c.CFDXML),
+                    Number("User_Id", gUsuario.ID)}
+                If Supplier.Rows.Count > 0 Then
+                    Fields.Add(Number("EmisorClave", CInt(Supplier.Rows(0)("IdCliente"))))
+                    Fields.Add(Text("cliente_id", Supplier.Rows(0)("IdCliente").ToString))
+                    Fields.Add(Text("Email", Supplier.Rows(0)("Email").ToString))
+                End If
+                c.Id = Functions.InsertinBook("eFact_ReceivedCFD", Fields, Nothing)
+                For Each Pago In Cfdi.Pagos
+                    SqlHelper.ExecuteNonQuery("INSERT INTO eFact_RecepcionPagos (PUUID, UUID, PFecha, PImporte) VALUES (@PUUID, @UUID, @PFecha, @PImporte)", CONFIG.SystemConnectionString,
+                                              {"@PUUID", "@UUID", "@PFecha", "@PImporte"}, {c.UUID, Pago.Item1, Pago.Item2, Pago.Item3})
+                Next
+                Log(FileName, c, True, "Importado")
+                Return c
+            Catch ex As Exception
+                Log(FileName, If(Cfdi Is Nothing, Nothing, Cfdi.Comprobante), False, ex.Message)
+                Throw New Exception(String.Format("{0}: {1}", IO.Path.GetFileName(FileName), ex.Message))
+            End Try
+        End Function
+
+        Private Shared Sub Log(ByVal FileName As String, ByVal c As CLS_ComprobanteInfo, ByVal Imported As Boolean, ByVal Resultado As String)
+            SqlHelper.ExecuteNonQuery("INSERT INTO eFact_ImportCFD (UUID, EmisorRFC, FileName, ImportDate, Usuario, Imported, Resultado) VALUES (@UUID, @RFC, @File, NOW(), @User, @Imported, @Resultado)",
+                                      CONFIG.SystemConnectionString, {"@UUID", "@RFC", "@File", "@User", "@Imported", "@Resultado"},
+                                      {If(c Is Nothing, Nothing, c.UUID), If(c Is Nothing, Nothing, c.EmisorRFC), FileName, gUsuario.Login, Imported, Resultado})
+        End Sub
 
         Public Function GetImportCFDtable(ByVal UUID As String) As DataTable
             Throw New NotImplementedException("Facturas recibidas: historial")
@@ -283,24 +429,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
         Inherits Form
     End Class
 
-    Public Class CLS_Invoices
-        Public Sub RestoreDevexpressLayout(ByVal Owner As Form, ByVal View As DevExpress.XtraGrid.Views.Grid.GridView)
-            Throw New NotImplementedException("Facturas recibidas: layout")
-        End Sub
-
-        Public Sub SaveDevexpressLayout(ByVal Owner As Form, ByVal View As DevExpress.XtraGrid.Views.Grid.GridView)
-            Throw New NotImplementedException("Facturas recibidas: layout")
-        End Sub
-
-        Public Sub ExportXML(ByVal Selection As LORVAVEX.MINETRA.WinForms.Common.GridCheckMarksSelection)
-            Throw New NotImplementedException("Facturas recibidas: exportar XML")
-        End Sub
-
-        Public Sub ExportPDF(ByVal Selection As LORVAVEX.MINETRA.WinForms.Common.GridCheckMarksSelection, ByVal Direction As CLS_ComprobanteInfo.eCFDDirection)
-            Throw New NotImplementedException("Facturas recibidas: exportar PDF")
-        End Sub
-    End Class
-
     Public Class CLS_FacturaPreview
         Public Shared Sub ShowPreviewSelector(ByVal Comprobante As CLS_ComprobanteInfo, ByVal Index As Integer)
             Throw New NotImplementedException("Facturas recibidas: vista previa")
@@ -337,12 +465,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
 End Namespace
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms.Forms
-    Public Class ImportCfdForm
-        Inherits Form
-        Public Property CFDDirection As CLS_ComprobanteInfo.eCFDDirection
-        Public ImportDirectionComboBoxEdit As New DevExpress.XtraEditors.ComboBoxEdit
-    End Class
-
     Public Class ComprobanteDetailForm
         Inherits Form
         Public Sub New(ByVal Comprobante As CLS_ComprobanteInfo)

@@ -166,6 +166,15 @@ Namespace LORVAVEX.PROCNASA.DataAccess
                            Using Reader = Cmd.ExecuteReader()
                                dt.Load(Reader)
                            End Using
+                           ' Like a data adapter's fill: the columns carry the data, not the table's constraints.
+                           dt.PrimaryKey = Nothing
+                           dt.Constraints.Clear()
+                           For Each Column As DataColumn In dt.Columns
+                               Column.AllowDBNull = True
+                               Column.ReadOnly = False
+                               Column.AutoIncrement = False
+                               Column.MaxLength = -1
+                           Next
                            Return dt
                        End Function)
         End Function

@@ -22,7 +22,7 @@ Namespace LORVAVEX.MINETRA.WinForms
         Public FormNameBarStaticItem As New BarStaticItem
         Public ProgramMessageBarStaticItem As New BarStaticItem
         Public bEnableEvents As Boolean = True
-        Public bStart As Boolean
+        Public bStart As Boolean = True
         Public Property DescripcionFormulario As String
         Public Property FechaCreacionFormulario As Date
         Public Property FechaModificacionFormulario As Date
@@ -198,9 +198,12 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 End Namespace
 
 Namespace LORVAVEX.MINETRA.WinForms.Common
+    ''' <summary>
+    ''' The program's event log, "EventLog.log" beside the executable.
+    ''' </summary>
     Public Class CLS_EventLog
         Public Shared Sub AppendToLogFile(ByVal Text As String)
-            Throw New NotImplementedException("Facturas recibidas: buscar")
+            IO.File.AppendAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EventLog.log"), String.Format("{0:yyyy-MM-dd HH:mm:ss} {1}{2}", Now, Text, Environment.NewLine))
         End Sub
     End Class
 End Namespace

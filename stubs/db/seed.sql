@@ -2,3 +2,7 @@ INSERT IGNORE INTO Proveedores (IdCliente, RFC, RazonSocial, Telefono, Email) VA
  (1, 'AAA010101AAA', 'Papelera del Norte SA de CV', '8181000001', 'ventas@papelera.example'),
  (2, 'BBB020202BBB', 'Transportes Bajio SA de CV', '4771000002', 'cobranza@transbajio.example'),
  (3, 'CCC030303CCC', 'Servicios Contables SC', '5551000003', 'facturas@contables.example');
+INSERT IGNORE INTO eFact_GeneralConfig (Id, IdGuardataProject, IsDigitalizadorValidaNET, IsAutomaticSending2Guardata) VALUES (1, 1, 0, 0);
+INSERT IGNORE INTO eFact_EstatusPagado (num_doc, Nombre) VALUES
+ (1, 'Estatus Programado'), (2, 'Estatus Pagado'), (3, 'Remover Estatus'), (4, 'Pago Parcial');
+INSERT IGNORE INTO eFact_PermisosValidaNET (IdUsuario, VerEstatusPagado, Cancelar, ValidarSAT) VALUES (1, 1, 1, 1), (2, 1, 0, 0), (5, 1, 1, 1);
