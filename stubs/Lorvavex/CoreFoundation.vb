@@ -355,21 +355,6 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
         End Function
     End Class
 
-    ''' <summary>
-    ''' Files attached to a field of a book's record.
-    ''' </summary>
-    Public Class CLS_FileFieldAttachmentBAL
-        Public Property ConnectionString As String
-
-        Public Function GetFileName(ByVal BookId As Integer, ByVal Section As String, ByVal Id As Integer, ByVal FieldName As String) As String
-            Throw New NotImplementedException("Facturas recibidas: vista previa")
-        End Function
-
-        Public Function UploadFile(ByVal BookId As Integer, ByVal Section As String, ByVal Id As Integer, ByVal FieldName As String, ByVal UserInitials As String, ByVal FileName As String) As Integer
-            Throw New NotImplementedException("Facturas recibidas: adjuntar PDF")
-        End Function
-    End Class
-
     Public Class CLS_ReportBAL
         Public Function GetReport(ByVal Name As String) As EntityObjects.CLS_ReportInfo
             Throw New NotImplementedException("Facturas recibidas: envía acuse")

@@ -156,16 +156,34 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
         Public Property Estado As String = ""
     End Class
 
-    Public Class CLS_ComprobanteBAL
+    Partial Public Class CLS_ComprobanteBAL
         Public Property ConnectionString As String
         Public Property CanceloDocumento As Boolean
 
+        ''' <summary>
+        ''' The invoice with the record number Comprobante.Id, or Nothing.
+        ''' </summary>
         Public Function GetComprobante(ByVal Comprobante As CLS_ComprobanteInfo) As CLS_ComprobanteInfo
-            Throw New NotImplementedException("Facturas recibidas")
+            Return Read("NUM_DOC", Comprobante.Id)
         End Function
 
         Public Function GetComprobante(ByVal UUID As String, ByVal BookName As String) As CLS_ComprobanteInfo
-            Throw New NotImplementedException("Facturas recibidas")
+            Return Read("UUID", UUID)
+        End Function
+
+        Private Function Read(ByVal Column As String, ByVal Value As Object) As CLS_ComprobanteInfo
+            Dim dt = SqlHelper.ExecuteDatatable(String.Format("SELECT * FROM eFact_ReceivedCFD WHERE NUM_DOC > 0 AND {0} = @Value", Column), Connection(), {"@Value"}, {Value})
+            If dt.Rows.Count = 0 Then Return Nothing
+            Dim r = dt.Rows(0)
+            Dim Text = Function(n As String) r(n).ToString
+            Dim Day = Function(n As String) If(IsDBNull(r(n)), Date.MinValue, CDate(r(n)))
+            Return New CLS_ComprobanteInfo With {.Id = CInt(r("NUM_DOC")), .ComprobanteBookId = CInt(r("CVE_BLOQ")), .OperationBookId = CInt(r("CVE_BLOQ")), .OperationId = CInt(r("NUM_DOC")),
+                .UUID = Text("UUID"), .Version = Text("Version"), .FolioSeries = Text("FolioSeries"), .FolioNumber = Text("FolioNumber"), .EmisorRFC = Text("EmisorRFC"),
+                .EmisorName = Text("EmisorName"), .ReceptorRfc = Text("ReceptorRfc"), .ReceptorName = Text("ReceptorName"), .InvoiceDate = Day("InvoiceDate"),
+                .SubTotal = CDec(r("SubTotal")), .IVA = CDec(r("IVA")), .Total = CDec(r("Total")), .Moneda = Text("Moneda"), .MetodoDePago = Text("MetodoDePago"),
+                .CFDXML = Text("CFDXML"), .PDFFile = Text("PDFFile"), .Referencia = Text("Referencia"), .IsCancelled = CBool(r("IsCancelled")),
+                .isCancelledSAT = CBool(r("IsCancelledSAT")), .IsCancelledInGuardata = CBool(r("IsCancelledInGuardata")), .CancelledOn = Day("CancelledOn"),
+                .CancelledOnSAT = Day("CancelledOnSAT"), .IsProgramado = CBool(r("IsProgramado")), .IsPaid = CBool(r("IsPaid")), .EstadoPagado = CInt(r("EstadoPagado"))}
         End Function
 
         ''' <summary>
@@ -200,10 +218,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
             Throw New NotImplementedException("Facturas recibidas: estatus pagado")
         End Function
 
-        Public Function UpdateReferencia(ByVal BookName As String, ByVal Id As Integer, ByVal Referencia As String) As Integer
-            Throw New NotImplementedException("Facturas recibidas: número de documento")
-        End Function
-
         Public Shared Function GetCfdiStatus(ByVal EmisorRFC As String, ByVal ReceptorRFC As String, ByVal Total As Double, ByVal UUID As String) As CLS_SAT_Status
             Throw New NotImplementedException("Facturas recibidas: cancelar")
         End Function
@@ -224,13 +238,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
             Throw New NotImplementedException("Facturas recibidas: validar en SAT")
         End Function
 
-        Public Function ExtraerQRDeImagenesDePDF(ByVal FileName As String) As List(Of String)
-            Throw New NotImplementedException("Facturas recibidas: adjuntar PDF")
-        End Function
-
-        Public Function Save(ByVal Comprobante As CLS_ComprobanteInfo, ByVal BookName As String) As Integer
-            Throw New NotImplementedException("Facturas recibidas: adjuntar PDF")
-        End Function
     End Class
 
     Public Class CLS_CancelacionCFDI
@@ -241,25 +248,44 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
 
     Public Class CLS_ComprobanteDAO
         Public Function UpdateStatusPagado2(ByVal Comprobante As CLS_ComprobanteInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Return SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET EstadoPagado = @Estado WHERE NUM_DOC = @Id", CONFIG.SystemConnectionString,
+                                             {"@Estado", "@Id"}, {Comprobante.EstadoPagado, Comprobante.Id})
         End Function
     End Class
 
+    ''' <summary>
+    ''' Series of documents (eFact_Series), each kept in a book.
+    ''' </summary>
     Public Class CLS_SerieBAL
         Public Property ConnectionString As String
 
         Public Function GetSeriesBySerie(ByVal Serie As String, Optional ByVal ConnectionString As String = Nothing) As CLS_SerieInfo
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT S.Id, S.Serie, M.Id AS BookId FROM eFact_Series S JOIN eBOOK_Maestra M ON M.Name = S.BookName WHERE S.Serie = @Serie",
+                                                If(ConnectionString, If(Me.ConnectionString, CONFIG.SystemConnectionString)), {"@Serie"}, {Serie})
+            If dt.Rows.Count = 0 Then Return Nothing
+            Return New CLS_SerieInfo With {.Id = CInt(dt.Rows(0)("Id")), .Serie = dt.Rows(0)("Serie").ToString, .BookId = CInt(dt.Rows(0)("BookId"))}
         End Function
     End Class
 
+    ''' <summary>
+    ''' The operation behind a document: its record in the series' book.
+    ''' </summary>
     Public Class CLS_OperacionDAO
+        Protected Shared Function BookTable(ByVal BookId As Integer) As String
+            Return SqlHelper.ExecuteScalar("SELECT HeaderTable FROM eBOOK_Maestra WHERE Id = @Id", CONFIG.SystemConnectionString, {"@Id"}, {BookId}).ToString
+        End Function
+
         Public Function GetOperacionByComprobante(ByVal Serie As CLS_SerieInfo, ByVal OperationBookId As Integer, ByVal OperationId As Integer) As CLS_OperacionInfo
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Dim dt = SqlHelper.ExecuteDatatable(String.Format("SELECT NUM_DOC, CVE_BLOQ, PDFFile, EstadoPagado FROM {0} WHERE NUM_DOC = @Id", BookTable(Serie.BookId)),
+                                                CONFIG.SystemConnectionString, {"@Id"}, {OperationId})
+            If dt.Rows.Count = 0 Then Return New CLS_OperacionInfo
+            Dim r = dt.Rows(0)
+            Return New CLS_OperacionInfo With {.Id = CInt(r("NUM_DOC")), .BookId = CInt(r("CVE_BLOQ")), .PDFFile = r("PDFFile").ToString, .EstadoPagado = CInt(r("EstadoPagado"))}
         End Function
 
         Public Function UpdateStatusPagado2(ByVal Operacion As CLS_OperacionInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Return SqlHelper.ExecuteNonQuery(String.Format("UPDATE {0} SET EstadoPagado = @Estado WHERE NUM_DOC = @Id", BookTable(Operacion.BookId)), CONFIG.SystemConnectionString,
+                                             {"@Estado", "@Id"}, {Operacion.EstadoPagado, Operacion.Id})
         End Function
     End Class
 
@@ -267,7 +293,8 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
         Inherits CLS_OperacionDAO
 
         Public Function SavePDFFile(ByVal Operacion As CLS_OperacionInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: adjuntar PDF")
+            Return SqlHelper.ExecuteNonQuery(String.Format("UPDATE {0} SET PDFFile = @File, HasAttachment = 1 WHERE NUM_DOC = @Id", BookTable(Operacion.BookId)), CONFIG.SystemConnectionString,
+                                             {"@File", "@Id"}, {Operacion.PDFFile, Operacion.Id})
         End Function
     End Class
 
@@ -322,7 +349,7 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Complementos
 End Namespace
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Interfaces
-    Public Class CLS_ImportCFDBAL
+    Partial Public Class CLS_ImportCFDBAL
         Public Property ImportCFDXMLTable As DataTable
 
         ''' <summary>
@@ -370,10 +397,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Interfaces
                                       CONFIG.SystemConnectionString, {"@UUID", "@RFC", "@File", "@User", "@Imported", "@Resultado"},
                                       {If(c Is Nothing, Nothing, c.UUID), If(c Is Nothing, Nothing, c.EmisorRFC), FileName, gUsuario.Login, Imported, Resultado})
         End Sub
-
-        Public Function GetImportCFDtable(ByVal UUID As String) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: historial")
-        End Function
 
         Public Shared Function GetImportCFDXMLTableByUUID(ByVal UUID As String) As DataTable
             Throw New NotImplementedException("Facturas recibidas: envía acuse")
@@ -429,26 +452,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
         Inherits Form
     End Class
 
-    Public Class CLS_FacturaPreview
-        Public Shared Sub ShowPreviewSelector(ByVal Comprobante As CLS_ComprobanteInfo, ByVal Index As Integer)
-            Throw New NotImplementedException("Facturas recibidas: vista previa")
-        End Sub
-
-        Public Shared Sub ShowPreviewPDF(ByVal Comprobante As CLS_ComprobanteInfo, ByVal Print As Boolean)
-            Throw New NotImplementedException("Facturas recibidas: vista previa")
-        End Sub
-
-        Public Shared Sub ShowPreviewCBB(ByVal Comprobante As CLS_ComprobanteInfo)
-            Throw New NotImplementedException("Facturas recibidas: vista previa")
-        End Sub
-    End Class
-
-    Public Class CLS_Prompt
-        Public Shared Function Show(ByVal Title As String, ByVal Caption As String, ByRef Text As String) As DialogResult
-            Throw New NotImplementedException("Facturas recibidas: número de documento")
-        End Function
-    End Class
-
     Public Class CLS_Interface2Guardata
         Public Function StartCancelacion(ByVal UUID As String, ByVal ConnectionString As String, ByVal Splash As DevExpress.XtraSplashScreen.SplashScreenManager, ByVal Origen As String, ByRef Processed As Integer) As Hashtable
             Throw New NotImplementedException("Facturas recibidas: Guardata")
@@ -465,13 +468,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
 End Namespace
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms.Forms
-    Public Class ComprobanteDetailForm
-        Inherits Form
-        Public Sub New(ByVal Comprobante As CLS_ComprobanteInfo)
-            Throw New NotImplementedException("Facturas recibidas: visor XML")
-        End Sub
-    End Class
-
     Public Class CancelReasonForm
         Inherits Form
         Public Property OnlyBySustitution As Boolean

@@ -4,7 +4,7 @@ Imports System.Xml.Linq
 Imports LORVAVEX.PROCNASA.[GLOBAL]
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
-    Public Class CLS_Invoices
+    Partial Public Class CLS_Invoices
         ''' <summary>
         ''' The layout file of a user's grid: "Layouts/&lt;login&gt;_&lt;form&gt;_&lt;grid&gt;.xml" beside the executable.
         ''' </summary>
@@ -33,14 +33,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
             Call New XDocument(New XElement("Layout", View.Columns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(
                 Function(c) New XElement("Column", New XAttribute("FieldName", c.FieldName), New XAttribute("Visible", c.Visible),
                                          New XAttribute("VisibleIndex", c.VisibleIndex), New XAttribute("Width", c.Width))))).Save(File)
-        End Sub
-
-        Public Sub ExportXML(ByVal Selection As LORVAVEX.MINETRA.WinForms.Common.GridCheckMarksSelection)
-            Throw New NotImplementedException("Facturas recibidas: exportar XML")
-        End Sub
-
-        Public Sub ExportPDF(ByVal Selection As LORVAVEX.MINETRA.WinForms.Common.GridCheckMarksSelection, ByVal Direction As CLS_ComprobanteInfo.eCFDDirection)
-            Throw New NotImplementedException("Facturas recibidas: exportar PDF")
         End Sub
     End Class
 End Namespace

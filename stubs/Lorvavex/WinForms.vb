@@ -208,14 +208,6 @@ Namespace LORVAVEX.MINETRA.WinForms.Common
     End Class
 End Namespace
 
-Namespace LORVAVEX.MINETRA.WinForms.Common.Classes
-    Public Class CLS_Excel
-        Public Shared Sub ExportAndOpenExcelFile(ByVal Grid As DevExpress.XtraGrid.GridControl)
-            Throw New NotImplementedException("Facturas recibidas: exportar a Excel")
-        End Sub
-    End Class
-End Namespace
-
 Namespace LORVAVEX.MINETRA.WinForms.eBook
     Public Class CLS_Report
         Public Shared Function LoadRPT(ByVal FileName As String, ByVal Parameters As Hashtable, ByVal ConnectionString As String) As CrystalDecisions.CrystalReports.Engine.ReportDocument

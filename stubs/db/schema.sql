@@ -74,3 +74,5 @@ CREATE TABLE IF NOT EXISTS eFact_PermisosValidaNET (
   IdUsuario INT PRIMARY KEY, VerEstatusPagado TINYINT(1) NOT NULL, Cancelar TINYINT(1) NOT NULL, ValidarSAT TINYINT(1) NOT NULL
 );
 CREATE TABLE IF NOT EXISTS eFact_UsuarioAgrupacion (Login VARCHAR(30) NOT NULL, IdAgrupacion INT NOT NULL, PRIMARY KEY (Login, IdAgrupacion));
+-- Facturak's series of documents and the book each one keeps its documents in.
+CREATE TABLE IF NOT EXISTS eFact_Series (Id INT PRIMARY KEY, Serie VARCHAR(25) NOT NULL UNIQUE, BookName VARCHAR(100) NOT NULL);

@@ -6,3 +6,4 @@ INSERT IGNORE INTO eFact_GeneralConfig (Id, IdGuardataProject, IsDigitalizadorVa
 INSERT IGNORE INTO eFact_EstatusPagado (num_doc, Nombre) VALUES
  (1, 'Estatus Programado'), (2, 'Estatus Pagado'), (3, 'Remover Estatus'), (4, 'Pago Parcial');
 INSERT IGNORE INTO eFact_PermisosValidaNET (IdUsuario, VerEstatusPagado, Cancelar, ValidarSAT) VALUES (1, 1, 1, 1), (2, 1, 0, 0), (5, 1, 1, 1);
+INSERT IGNORE INTO eFact_Series (Id, Serie, BookName) VALUES (1, 'Recibidas', 'eFact_ReceivedCFD');
