@@ -355,13 +355,20 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
         End Function
     End Class
 
+    ''' <summary>
+    ''' The reports of the system (eBOOK_Reportes).
+    ''' </summary>
     Public Class CLS_ReportBAL
         Public Function GetReport(ByVal Name As String) As EntityObjects.CLS_ReportInfo
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim Id = SqlHelper.ExecuteScalar("SELECT Id FROM eBOOK_Reportes WHERE Name = @Name", CONFIG.SystemConnectionString, {"@Name"}, {Name})
+            Return If(Id Is Nothing, Nothing, New EntityObjects.CLS_ReportInfo With {.Id = CInt(Id), .Name = Name})
         End Function
 
+        ''' <summary>
+        ''' Where the report's file is kept in the folder.
+        ''' </summary>
         Public Function GetRPTFilePath(ByVal Folder As String, ByVal ReportId As Integer) As String
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Return IO.Path.Combine(Folder, SqlHelper.ExecuteScalar("SELECT FileName FROM eBOOK_Reportes WHERE Id = @Id", CONFIG.SystemConnectionString, {"@Id"}, {ReportId}).ToString)
         End Function
     End Class
 End Namespace
@@ -376,7 +383,8 @@ End Namespace
 Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.DefaultBooks
     Public Class CLS_CompaniaBAL
         Public Function GetCompaniaInfo() As EntityObjects.DefaultBooks.CLS_CompaniaInfo
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT RazonSocial, NombreComercial FROM eBOOK_Compania ORDER BY Id LIMIT 1", CONFIG.SystemConnectionString)
+            Return New EntityObjects.DefaultBooks.CLS_CompaniaInfo With {.RazonSocial = dt.Rows(0)("RazonSocial").ToString, .NombreComercial = dt.Rows(0)("NombreComercial").ToString}
         End Function
     End Class
 
@@ -384,8 +392,13 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.DefaultBooks
     End Class
 
     Public Class EndUserSupplier
+        ''' <summary>
+        ''' The supplier's contact in the suppliers' portal, or Nothing.
+        ''' </summary>
         Public Function GetContactInfoByClaveSupplier(ByVal ClaveSupplier As Integer) As EntityObjects.DefaultBooks.CLS_ContactUserInfo
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT UserName, Password FROM eBOOK_SupplierContact WHERE ClaveSupplier = @Clave", CONFIG.SystemConnectionString, {"@Clave"}, {ClaveSupplier})
+            If dt.Rows.Count = 0 Then Return Nothing
+            Return New EntityObjects.DefaultBooks.CLS_ContactUserInfo With {.UserName = dt.Rows(0)("UserName").ToString, .Password = dt.Rows(0)("Password").ToString}
         End Function
     End Class
 End Namespace
@@ -405,7 +418,9 @@ End Namespace
 Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks
     Public Class CLS_EmailTemplate
         Public Function GetEmailTemplate(ByVal Name As String) As EntityObjects.InternalBooks.CLS_EmailTemplateInfo
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim dt = SqlHelper.ExecuteDatatable("SELECT Id, Subject, Body FROM eBOOK_EmailTemplate WHERE Name = @Name", CONFIG.SystemConnectionString, {"@Name"}, {Name})
+            If dt.Rows.Count = 0 Then Return Nothing
+            Return New EntityObjects.InternalBooks.CLS_EmailTemplateInfo With {.Id = CInt(dt.Rows(0)("Id")), .Subject = dt.Rows(0)("Subject").ToString, .Body = dt.Rows(0)("Body").ToString}
         End Function
     End Class
 End Namespace
@@ -420,8 +435,13 @@ End Namespace
 
 Namespace LORVAVEX.MINETRA.CoreFoundation.Estuder.BusinessLayer
     Public Class CLS_ClientConfiguration
+        ''' <summary>
+        ''' The client's SMTP settings (Estuder_ClientConfiguration).
+        ''' </summary>
         Public Function GetConfig() As EntityObjects.CLS_EstuderConfigurationInfo
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim r = SqlHelper.ExecuteDatatable("SELECT * FROM Estuder_ClientConfiguration ORDER BY Id LIMIT 1", CONFIG.SystemConnectionString).Rows(0)
+            Return New EntityObjects.CLS_EstuderConfigurationInfo With {.SmtpServer = r("SmtpServer").ToString, .SmtpPort = CInt(r("SmtpPort")), .SmtpLogin = r("SmtpLogin").ToString,
+                                                                        .SmtpPass = r("SmtpPass").ToString, .SmtpSSL = CBool(r("SmtpSSL"))}
         End Function
     End Class
 End Namespace
@@ -452,11 +472,11 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
     ''' </summary>
     Public Class CLS_LicenseServiceProxy
         Public Function LicenseServiceActive() As Boolean
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
 
         Public Function GetProject(ByVal Id As Integer) As EntityObjects.CLS_ProjectInfo
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
     End Class
 

@@ -214,35 +214,59 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer
             Return If(String.IsNullOrEmpty(ConnectionString), CONFIG.SystemConnectionString, ConnectionString)
         End Function
 
+        ''' <summary>
+        ''' Stores the invoice's paid status (EstadoPagado, IsProgramado, IsPaid).
+        ''' </summary>
         Public Function PagaComprobante(ByVal Comprobante As CLS_ComprobanteInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: estatus pagado")
+            Return SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET EstadoPagado = @Estado, IsProgramado = @Programado, IsPaid = @Paid WHERE NUM_DOC = @Id", Connection(),
+                                             {"@Estado", "@Programado", "@Paid", "@Id"}, {Comprobante.EstadoPagado, Comprobante.IsProgramado, Comprobante.IsPaid, Comprobante.Id})
         End Function
 
+        ''' <summary>
+        ''' The CFDI's status before the SAT.
+        ''' </summary>
         Public Shared Function GetCfdiStatus(ByVal EmisorRFC As String, ByVal ReceptorRFC As String, ByVal Total As Double, ByVal UUID As String) As CLS_SAT_Status
-            Throw New NotImplementedException("Facturas recibidas: cancelar")
+            Dim Estado = SAT.CLS_ServicioSAT.Consulta(UUID)
+            Return New CLS_SAT_Status With {.Estado = Estado.Item1, .EsCancelable = Estado.Item2}
         End Function
 
+        ''' <summary>
+        ''' Cancels the invoice before the SAT and marks it cancelled, with its reason.
+        ''' </summary>
         Public Function CancelaComprobante(ByVal Comprobante As CLS_ComprobanteInfo, ByVal Motivo As String, ByVal UUIDSustitucion As String, ByVal EnviarCorreo As Boolean) As Integer
-            Throw New NotImplementedException("Facturas recibidas: cancelar")
+            SAT.CLS_ServicioSAT.Cancela(Comprobante.UUID, Motivo, UUIDSustitucion)
+            Dim Rows = SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET IsCancelled = 1, IsCancelledSAT = 1, CancelledOn = NOW(), CancelledOnSAT = NOW(), MotivoCancelacion = @Motivo, UUIDSustitucion = @Sustitucion WHERE NUM_DOC = @Id",
+                                                 Connection(), {"@Motivo", "@Sustitucion", "@Id"}, {Motivo, UUIDSustitucion, Comprobante.Id})
+            CanceloDocumento = Rows > 0
+            Return Rows
         End Function
 
+        ''' <summary>
+        ''' "VIGENTE", "CANCELADO" or "NO ENCONTRADO", as the SAT answers.
+        ''' </summary>
         Public Function EstatusAnteSAT(ByVal EmisorRFC As String, ByVal ReceptorRFC As String, ByVal Total As Decimal, ByVal UUID As String) As String
-            Throw New NotImplementedException("Facturas recibidas: validar en SAT")
+            Return SAT.CLS_ServicioSAT.Consulta(UUID).Item1.ToUpper
         End Function
 
         Public Function SetComprobanteVigente(ByVal Comprobante As CLS_ComprobanteInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: validar en SAT")
+            Dim Day = Function(d As Date) If(d = Date.MinValue, CObj(DBNull.Value), d)
+            Return SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET IsCancelled = @Cancelled, IsCancelledSAT = @CancelledSAT, CancelledOn = @On, CancelledOnSAT = @OnSAT WHERE NUM_DOC = @Id", Connection(),
+                                             {"@Cancelled", "@CancelledSAT", "@On", "@OnSAT", "@Id"}, {Comprobante.IsCancelled, Comprobante.isCancelledSAT, Day(Comprobante.CancelledOn), Day(Comprobante.CancelledOnSAT), Comprobante.Id})
         End Function
 
         Public Function SetEstatusDeComprobanteRespectoAGuardata(ByVal Comprobante As CLS_ComprobanteInfo) As Integer
-            Throw New NotImplementedException("Facturas recibidas: validar en SAT")
+            Return SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET IsCancelledInGuardata = @Cancelled WHERE NUM_DOC = @Id", Connection(), {"@Cancelled", "@Id"}, {Comprobante.IsCancelledInGuardata, Comprobante.Id})
         End Function
 
     End Class
 
     Public Class CLS_CancelacionCFDI
         Public Shared Function GetEnumEsCancelable(ByVal EsCancelable As String) As CLS_ComprobanteInfo.eEsCancelable
-            Throw New NotImplementedException("Facturas recibidas: cancelar")
+            Select Case EsCancelable
+                Case "Cancelable sin aceptación" : Return CLS_ComprobanteInfo.eEsCancelable.CancelableSinAceptacion
+                Case "Cancelable con aceptación" : Return CLS_ComprobanteInfo.eEsCancelable.CancelableConAceptacion
+                Case Else : Return CLS_ComprobanteInfo.eEsCancelable.NoCancelable
+            End Select
         End Function
     End Class
 
@@ -398,12 +422,21 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Interfaces
                                       {If(c Is Nothing, Nothing, c.UUID), If(c Is Nothing, Nothing, c.EmisorRFC), FileName, gUsuario.Login, Imported, Resultado})
         End Sub
 
+        ''' <summary>
+        ''' The import history of a CFDI (file, date, user, imported or not, result).
+        ''' </summary>
         Public Shared Function GetImportCFDXMLTableByUUID(ByVal UUID As String) As DataTable
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Return SqlHelper.ExecuteDatatable("SELECT UUID, EmisorRFC, FileName, ImportDate, Usuario, Imported, Resultado FROM eFact_ImportCFD WHERE UUID = @UUID ORDER BY Id",
+                                              CONFIG.SystemConnectionString, {"@UUID"}, {UUID})
         End Function
 
+        ''' <summary>
+        ''' An HTML table of import results.
+        ''' </summary>
         Public Function CreateHTMLResultBody(ByVal Rows As DataRow()) As String
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Return "<table><tr><th>UUID</th><th>Archivo</th><th>Fecha</th><th>Resultado</th></tr>" &
+                   String.Join("", Rows.Select(Function(r) String.Format("<tr><td>{0}</td><td>{1}</td><td>{2:yyyy-MM-dd HH:mm}</td><td>{3}</td></tr>", r("UUID"),
+                   Net.WebUtility.HtmlEncode(IO.Path.GetFileName(r("FileName").ToString)), r("ImportDate"), Net.WebUtility.HtmlEncode(r("Resultado").ToString)))) & "</table>"
         End Function
 
         Public Sub EnviaAcuseAProveedores()
@@ -468,12 +501,6 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
 End Namespace
 
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms.Forms
-    Public Class CancelReasonForm
-        Inherits Form
-        Public Property OnlyBySustitution As Boolean
-        Public Property MotivoCancelacion As String
-        Public Property UUID As String
-    End Class
 End Namespace
 
 Namespace LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.Facturak

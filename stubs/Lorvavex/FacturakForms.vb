@@ -96,3 +96,50 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms.Forms
         End Sub
     End Class
 End Namespace
+
+Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms.Forms
+    ''' <summary>
+    ''' The SAT reason of a cancellation and, for reason 01, the UUID of the CFDI that replaces it.
+    ''' With OnlyBySustitution only reason 01 is offered.
+    ''' </summary>
+    Public Class CancelReasonForm
+        Inherits Form
+
+        Public Property OnlyBySustitution As Boolean
+        Public Property MotivoCancelacion As String
+        Public Property UUID As String
+        Private ReadOnly MotivoComboBox As New ComboBox With {.Name = "MotivoComboBox", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(110, 10), .Width = 370}
+        Private ReadOnly UUIDTextBox As New TextBox With {.Name = "UUIDTextBox", .Location = New Point(110, 40), .Width = 370}
+
+        Public Sub New()
+            Text = "Motivo de cancelación"
+            ClientSize = New Size(490, 110)
+            StartPosition = FormStartPosition.CenterScreen
+            Dim Accept As New Button With {.Text = "Aceptar", .Location = New Point(310, 75)}
+            Dim Cancel As New Button With {.Text = "Cancelar", .Location = New Point(400, 75), .DialogResult = DialogResult.Cancel}
+            AddHandler Accept.Click, AddressOf Accept_Click
+            Controls.AddRange({New Label With {.Text = "Motivo", .Location = New Point(10, 13)}, MotivoComboBox,
+                               New Label With {.Text = "UUID sustituto", .Location = New Point(10, 43)}, UUIDTextBox, Accept, Cancel})
+            CancelButton = Cancel
+        End Sub
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            MotivoComboBox.Items.Add("01 - Comprobante emitido con errores con relación")
+            If Not OnlyBySustitution Then
+                MotivoComboBox.Items.AddRange({"02 - Comprobante emitido con errores sin relación", "03 - No se llevó a cabo la operación", "04 - Operación nominativa relacionada en una factura global"})
+            End If
+            MotivoComboBox.SelectedIndex = If(OnlyBySustitution, 0, 1)
+            MyBase.OnLoad(e)
+        End Sub
+
+        Private Sub Accept_Click(sender As Object, e As EventArgs)
+            MotivoCancelacion = MotivoComboBox.Text.Substring(0, 2)
+            UUID = UUIDTextBox.Text.Trim
+            If MotivoCancelacion = "01" AndAlso UUID = "" Then
+                MessageBox.Show(Me, "Capture el UUID del comprobante que sustituye al cancelado.", "Aviso")
+                Return
+            End If
+            DialogResult = DialogResult.OK
+        End Sub
+    End Class
+End Namespace

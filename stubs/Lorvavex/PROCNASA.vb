@@ -306,9 +306,20 @@ End Namespace
 Namespace LORVAVEX.PROCNASA.BusinessLayer
     Public Class CLS_Email
         Public Shared Function SendEmailMessage(ByVal Server As String, ByVal Port As Integer, ByVal Login As String, ByVal Password As String, ByVal From As String, ByVal DisplayName As String,
-                                                ByVal [To] As List(Of String), ByVal Subject As String, ByVal Body As String, ByVal IsHtml As Boolean, ByVal Notify As Boolean,
+                                                ByVal [To] As List(Of String), ByVal Subject As String, ByVal Body As String, ByVal HighPriority As Boolean, ByVal IsHtml As Boolean,
                                                 ByVal Attachments As List(Of String), ByVal SSL As Boolean) As Boolean
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            ' No SMTP server can be reached here: the message is written as a file to the outbox
+            ' folder "Outbox" beside the executable.
+            Using Client As New Net.Mail.SmtpClient(Server, Port) With {.EnableSsl = SSL, .Credentials = New Net.NetworkCredential(Login, Password),
+                .DeliveryMethod = Net.Mail.SmtpDeliveryMethod.SpecifiedPickupDirectory, .PickupDirectoryLocation = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox")},
+                  Message As New Net.Mail.MailMessage With {.From = New Net.Mail.MailAddress(From, DisplayName), .Subject = Subject, .Body = Body, .IsBodyHtml = IsHtml,
+                    .Priority = If(HighPriority, Net.Mail.MailPriority.High, Net.Mail.MailPriority.Normal)}
+                IO.Directory.CreateDirectory(Client.PickupDirectoryLocation)
+                [To].ForEach(Sub(a) Message.To.Add(a.Trim))
+                If Attachments IsNot Nothing Then Attachments.ForEach(Sub(f) Message.Attachments.Add(New Net.Mail.Attachment(f)))
+                Client.Send(Message)
+            End Using
+            Return True
         End Function
     End Class
 End Namespace

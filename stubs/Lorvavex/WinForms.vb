@@ -210,8 +210,16 @@ End Namespace
 
 Namespace LORVAVEX.MINETRA.WinForms.eBook
     Public Class CLS_Report
+        ''' <summary>
+        ''' The report of the file, with its parameters' values.
+        ''' </summary>
         Public Shared Function LoadRPT(ByVal FileName As String, ByVal Parameters As Hashtable, ByVal ConnectionString As String) As CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Throw New NotImplementedException("Facturas recibidas: envía acuse")
+            Dim Report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            Report.Load(FileName)
+            For Each Key In Parameters.Keys
+                Report.SetParameterValue(Key.ToString, Parameters(Key))
+            Next
+            Return Report
         End Function
     End Class
 End Namespace

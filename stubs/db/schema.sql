@@ -76,3 +76,13 @@ CREATE TABLE IF NOT EXISTS eFact_PermisosValidaNET (
 CREATE TABLE IF NOT EXISTS eFact_UsuarioAgrupacion (Login VARCHAR(30) NOT NULL, IdAgrupacion INT NOT NULL, PRIMARY KEY (Login, IdAgrupacion));
 -- Facturak's series of documents and the book each one keeps its documents in.
 CREATE TABLE IF NOT EXISTS eFact_Series (Id INT PRIMARY KEY, Serie VARCHAR(25) NOT NULL UNIQUE, BookName VARCHAR(100) NOT NULL);
+-- SAT stand-in: the state of each CFDI before the tax authority ('Vigente' or 'Cancelado') and
+-- whether it can be cancelled ('Cancelable sin aceptación', 'Cancelable con aceptación', 'No cancelable').
+CREATE TABLE IF NOT EXISTS SAT_EstatusCFDI (UUID VARCHAR(40) PRIMARY KEY, Estado VARCHAR(20) NOT NULL, EsCancelable VARCHAR(40) NOT NULL);
+-- MINETRA's default books used by the acknowledgement e-mail: company, SMTP settings, e-mail
+-- templates, suppliers' portal contacts and reports.
+CREATE TABLE IF NOT EXISTS eBOOK_Compania (Id INT PRIMARY KEY, RazonSocial VARCHAR(250), NombreComercial VARCHAR(250));
+CREATE TABLE IF NOT EXISTS Estuder_ClientConfiguration (Id INT PRIMARY KEY, SmtpServer VARCHAR(100), SmtpPort INT, SmtpLogin VARCHAR(100), SmtpPass VARCHAR(100), SmtpSSL TINYINT(1), Outbox VARCHAR(500));
+CREATE TABLE IF NOT EXISTS eBOOK_EmailTemplate (Id INT PRIMARY KEY, Name VARCHAR(100) NOT NULL UNIQUE, Subject VARCHAR(250), Body TEXT);
+CREATE TABLE IF NOT EXISTS eBOOK_SupplierContact (ClaveSupplier INT PRIMARY KEY, UserName VARCHAR(50), Password VARCHAR(50));
+CREATE TABLE IF NOT EXISTS eBOOK_Reportes (Id INT PRIMARY KEY, Name VARCHAR(100) NOT NULL UNIQUE, FileName VARCHAR(250));
