@@ -1,6 +1,6 @@
 ' Stand-in of the SAP .NET Connector (SAP.Middleware.Connector): a real registry of destination
 ' configurations; Ping checks the destination's own parameters and a function call records what it
-' was sent and answers from it. No SAP system is reached.
+' was sent and answers from it, as the receiving ERP function would. No SAP system is reached.
 Namespace SAP.Middleware.Connector
     Public Class RfcConfigParameters
         Inherits Dictionary(Of String, String)
@@ -141,20 +141,39 @@ Namespace SAP.Middleware.Connector
         End Sub
 
         ''' <summary>
-        ''' A value that the call was sent.
+        ''' A value the call was sent, or the answer of the receiving ERP function, made from what it
+        ''' was sent: ESTATUS "OK" when the document's XML carries the UUID and RFC sent, else "ER";
+        ''' FACTURA the ERP document (DOCUMENT when sent, else one made from REPO and the UUID);
+        ''' PAGO the TOTAL sent; any other value empty.
         ''' </summary>
         Public Function GetObject(ByVal name As String) As Object Implements IRfcFunction.GetObject
             CheckInvoked()
-            If Not m_Sent.ContainsKey(name) Then Throw New RfcAbapException(String.Format("Function {0} has no parameter {1}", m_Name, name))
-            Return m_Sent(name)
+            If m_Sent.ContainsKey(name) Then Return m_Sent(name)
+            Select Case name.ToUpper
+                Case "ESTATUS" : Return If(Rejection() = "", "OK", "ER")
+                Case "FACTURA" : Return If(Sent("DOCUMENT") <> "", Sent("DOCUMENT"), If(Sent("REPO") = "X", "CJ", If(Sent("REPO") = "V", "VJ", "FV")) & Sent("UUID").Replace("-", "").PadRight(8, "0"c).Substring(0, 8))
+                Case "PAGO" : Return Sent("TOTAL")
+                Case Else : Return ""
+            End Select
         End Function
 
         ''' <summary>
-        ''' A table of what the call was sent: one row per parameter (PARAMETER, VALUE).
+        ''' The call's log: one row (MENSAJE) saying what was done or why the document was rejected.
         ''' </summary>
         Public Function GetTable(ByVal name As String) As IRfcTable Implements IRfcFunction.GetTable
             CheckInvoked()
-            Return New RfcTable({"PARAMETER", "VALUE"}, m_Sent.Select(Function(kv) New String() {kv.Key, Convert.ToString(kv.Value)}))
+            Dim Message = If(Rejection() = "", String.Format("Documento {0} registrado con la factura {1}", Sent("UUID"), GetObject("FACTURA")), Rejection())
+            Return New RfcTable({"MENSAJE"}, {New String() {Message}})
+        End Function
+
+        Private Function Sent(ByVal name As String) As String
+            Return If(m_Sent.ContainsKey(name), Convert.ToString(m_Sent(name), Globalization.CultureInfo.InvariantCulture), "")
+        End Function
+
+        Private Function Rejection() As String
+            If Sent("UUID") = "" OrElse Sent("XML").IndexOf(Sent("UUID"), StringComparison.OrdinalIgnoreCase) < 0 Then Return String.Format("El XML no corresponde al UUID {0}", Sent("UUID"))
+            If Sent("RFC") = "" OrElse Sent("XML").IndexOf(Sent("RFC"), StringComparison.OrdinalIgnoreCase) < 0 Then Return String.Format("El XML no corresponde al RFC {0}", Sent("RFC"))
+            Return ""
         End Function
 
         Private Sub CheckInvoked()
