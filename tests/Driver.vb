@@ -45,6 +45,8 @@ Public Class Driver
         Next
         Dim Pending = Known.LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
         If Pending IsNot Pending_ Then Pending_ = Pending : PendingSince = Now
+        ' A dialog is answered once it has settled (shown, loaded and activated).
+        If Now < PendingSince.AddMilliseconds(300) Then Return
         If Not Busy AndAlso Pending IsNot Nothing AndAlso Pending.GetType.Name = "MessageBoxForm" AndAlso Now > PendingSince.AddSeconds(10) Then
             ' A message nobody expected: the test goes on, and the message is in what showed.
             Output("[UNANSWERED] " & TextOf(Pending))

@@ -25,8 +25,9 @@ Public Class RibbonTests
     Public Sub VerificationButtonRunsTheTableCheck()
         Dim Output = ClickRibbon(Function(m) m.ChkVerificationBarButtonItem, "Yes|OK")
 
-        StringAssert.Contains(" Progreso | ", Output)
+        StringAssert.Contains("verificación de tablas", Output)
         StringAssert.Contains("Proceso de verificación terminado correctamente.", Output)
+        StringAssert.DoesNotContain("terminado", ClickRibbon(Function(m) m.ChkVerificationBarButtonItem, "No"))
     End Sub
 
 End Class
