@@ -124,15 +124,16 @@ Public Class DataLayerTests
         IO.File.WriteAllText(File, "%PDF-1.4 documento")
         Dim DAL As New CLS_DigitalDocumentsDAL
         DAL.CreatefGetNumericValueString()
-        Dim Info As New CLS_DigitalDocumentsInfo With {.ClavePropietario = "AAA010101AAA", .NoControl = "F-00123", .ClavePadre = "FactRecibidas", .ClaveDocto = "PDF", .FileFullName = File}
+        Dim Owner = "R" & Guid.NewGuid.ToString("N").Substring(0, 11).ToUpper
+        Dim Info As New CLS_DigitalDocumentsInfo With {.ClavePropietario = Owner, .NoControl = "F-00123", .ClavePadre = "FactRecibidas", .ClaveDocto = "PDF", .FileFullName = File}
         DAL.Insert(Info)
 
-        Dim Found = DAL.GetDigitalDocumentsList("AAA010101AAA", "A123", "FactRecibidas")
+        Dim Found = DAL.GetDigitalDocumentsList(Owner, "A123", "FactRecibidas")
         Assert.That(Found.Rows.Count, [Is].EqualTo(1))
         Assert.That(Found.Rows(0)("Descripcion"), [Is].EqualTo("Factura PDF"))
         Assert.That(Found.Rows(0)("HasObservaciones"), [Is].EqualTo(False))
         Assert.That(DAL.GetDocumentFileFromDb(Info), [Is].EqualTo(IO.File.ReadAllBytes(File)))
-        Assert.That(DAL.GetDigitalDocumentsList("AAA010101AAA", "124", "FactRecibidas").Rows.Count, [Is].EqualTo(0))
+        Assert.That(DAL.GetDigitalDocumentsList(Owner, "124", "FactRecibidas").Rows.Count, [Is].EqualTo(0))
     End Sub
 
 End Class

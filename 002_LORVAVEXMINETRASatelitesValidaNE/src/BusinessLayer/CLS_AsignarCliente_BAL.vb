@@ -7,20 +7,16 @@ Namespace BusinessLayer
     ''' Suppliers assigned to an access-control record (book "AsignarCliente").
     ''' </summary>
     Public Class CLS_AsignarCliente_BAL
+        Inherits DataLayer.CLS_Asignacion_DAL
         Public Const BookName As String = "AsignarCliente"
-        Private AsignacionDAL As New DataLayer.CLS_Asignacion_DAL(BookName, "Idcliente, Email, IdAccessControl")
 
-        Public Function GetEntityObjectByIdControl(ByVal IdAccessControl As Integer) As DataTable
-            Return AsignacionDAL.GetEntityObjectByIdControl(IdAccessControl)
-        End Function
-
-        Public Function Delete(ByVal IdAccessControl As Integer) As Integer
-            Return AsignacionDAL.Delete(IdAccessControl)
-        End Function
+        Public Sub New()
+            MyBase.New(BookName, "Idcliente, Email, IdAccessControl")
+        End Sub
 
         Public Function Save(ByVal AsignarClienteInfo As CLS_AsignarCliente_Info) As Integer
             With AsignarClienteInfo
-                Return AsignacionDAL.Insert(New List(Of CLS_FieldValues) From {
+                Return Insert(New List(Of CLS_FieldValues) From {
                     New CLS_FieldValues(CLS_AsignarCliente_Info.FieldNames.IdCliente, CStr(.IdCliente), ModEnums.FieldType.Nu),
                     New CLS_FieldValues(CLS_AsignarCliente_Info.FieldNames.RazonSocial, .RazonSocial, ModEnums.FieldType.Characters),
                     New CLS_FieldValues(CLS_AsignarCliente_Info.FieldNames.Rfc, .Rfc, ModEnums.FieldType.Characters),

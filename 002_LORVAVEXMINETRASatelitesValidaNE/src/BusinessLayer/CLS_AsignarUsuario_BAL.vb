@@ -7,20 +7,16 @@ Namespace BusinessLayer
     ''' Users assigned to an access-control record (book "AsignarUsuario").
     ''' </summary>
     Public Class CLS_AsignarUsuario_BAL
+        Inherits DataLayer.CLS_Asignacion_DAL
         Public Const BookName As String = "AsignarUsuario"
-        Private AsignacionDAL As New DataLayer.CLS_Asignacion_DAL(BookName, "IdUsuario, Email, IdAccessControl")
 
-        Public Function GetEntityObjectByIdControl(ByVal IdAccessControl As Integer) As DataTable
-            Return AsignacionDAL.GetEntityObjectByIdControl(IdAccessControl)
-        End Function
-
-        Public Function Delete(ByVal IdAccessControl As Integer) As Integer
-            Return AsignacionDAL.Delete(IdAccessControl)
-        End Function
+        Public Sub New()
+            MyBase.New(BookName, "IdUsuario, Email, IdAccessControl")
+        End Sub
 
         Public Function Save(ByVal AsignarUsuarioInfo As CLS_AsignarUsuario_Info) As Integer
             With AsignarUsuarioInfo
-                Return AsignacionDAL.Insert(New List(Of CLS_FieldValues) From {
+                Return Insert(New List(Of CLS_FieldValues) From {
                     New CLS_FieldValues(CLS_AsignarUsuario_Info.FieldNames.IdUsuario, CStr(.IdUsuario), ModEnums.FieldType.Nu),
                     New CLS_FieldValues(CLS_AsignarUsuario_Info.FieldNames.Nombre, .Nombre, ModEnums.FieldType.Characters),
                     New CLS_FieldValues(CLS_AsignarUsuario_Info.FieldNames.Email, .Email, ModEnums.FieldType.Characters),
