@@ -482,7 +482,7 @@ Namespace LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 
     Public Class CLS_Project
         Public Function GetProjectFromSys(ByVal Id As Integer) As EntityObjects.CLS_ProjectInfo
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
     End Class
 End Namespace

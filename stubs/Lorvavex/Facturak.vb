@@ -457,6 +457,8 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.Entity
     End Class
 End Namespace
 
+' Guardata (the document repository) is reached only through a project of the licence service,
+' which always refuses here: its members refuse likewise.
 Namespace LORVAVEX.MINETRA.Satelites.Facturak.Business
     Public Class CLS_IoXMLBAL
         Public Class CLS_Interface2GuardataCore
@@ -465,17 +467,17 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.Business
 
     Public Class CLS_gMaestraBAL
         Public Function GetEntityObjectsByUUID(ByVal UUID As String, ByVal ConnectionString As String) As Entity.CLS_gMaestraInfo
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
 
         Public Function Save(ByVal Info As Entity.CLS_gMaestraInfo, ByVal Detail As Object, ByVal Attachments As Object, ByVal ConnectionString As String) As Integer
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
     End Class
 
     Public Class CLS_BitacoraBAL
         Public Shared Sub PushBitacora(ByVal Categoria As String, ByVal Archivo As String, ByVal Ruta As String, ByVal Id As Integer, ByVal Estatus As String, ByVal Origen As String, ByVal Mensaje As String)
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Sub
     End Class
 End Namespace
@@ -487,15 +489,15 @@ Namespace LORVAVEX.MINETRA.Satelites.Facturak.eFacturasWinForms
 
     Public Class CLS_Interface2Guardata
         Public Function StartCancelacion(ByVal UUID As String, ByVal ConnectionString As String, ByVal Splash As DevExpress.XtraSplashScreen.SplashScreenManager, ByVal Origen As String, ByRef Processed As Integer) As Hashtable
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
 
         Public Function StartImportation(ByVal UUID As String, ByVal ConnectionString As String, ByVal Splash As DevExpress.XtraSplashScreen.SplashScreenManager, ByVal Origen As String, ByRef Processed As Integer) As Hashtable
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
 
         Public Function VerificaUUID(ByVal Id As Integer, ByVal CFDXML As String) As String
-            Throw New NotImplementedException("Facturas recibidas: Guardata")
+            Throw New Exception("El servicio de licencias no está activo.")
         End Function
     End Class
 End Namespace
