@@ -113,6 +113,14 @@ Public Class ReceivedInvoicesTests
     <Test>
     Public Sub AccessControlFiltersTheInvoicesButNotForAdminsis()
         Search("", Sub(f) Assert.That(Rows(f).Any(Function(r) r("UUID").ToString = OtherUserUUID), [Is].False))
+        ' A month without Maria's invoices: an empty grid, and no window but the form itself.
+        gUsuario = LORVAVEX.PROCNASA.Classes.CLS_USUARIO.GetUsuaurioByLogin_("maria")
+        Assert.That(Driver.WithForm(New Forms.ReceivedInvoicesForm, "", Sub(f)
+                                                                            f.YearBarEditItem.EditValue = Today.AddMonths(-3).Year
+                                                                            f.MonthBarEditItem.EditValue = MonthName(Today.AddMonths(-3).Month)
+                                                                            f.SearchBarButtonItem.PerformClick()
+                                                                            Assert.That(Rows(f), [Is].Empty)
+                                                                        End Sub), [Does].Not.Contain(vbLf))
         gUsuario = LORVAVEX.PROCNASA.Classes.CLS_USUARIO.GetUsuaurioByLogin_("ADMINSIS")
         Search("", Sub(f) Assert.That(Rows(f).Any(Function(r) r("UUID").ToString = OtherUserUUID), [Is].True))
     End Sub

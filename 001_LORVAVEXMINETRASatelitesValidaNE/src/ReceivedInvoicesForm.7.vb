@@ -62,9 +62,9 @@ Partial Public Class ReceivedInvoicesForm
     Private Function AccessControlUser(ByVal Dt As DataTable) As DataTable
         Try
             CLS_EventLog.AppendToLogFile("INICIO")
-            Dim DtResult As New DataTable
-            ' Without access control info, a positive user id or any input rows, the result is
-            ' a new table with no columns and no rows, not the input table.
+            Dim DtResult As DataTable = If(Dt IsNot Nothing, Dt.Clone, New DataTable)
+            ' Without access control info, a positive user id or any matching rows, the result is
+            ' a table with the input table's columns and no rows, not the input table.
             If AccesoControlInfo IsNot Nothing AndAlso AccesoControlInfo.IdUser > 0 AndAlso (Dt IsNot Nothing AndAlso Dt.Rows.Count > 0) Then
                 Dim DtUserControl As DataTable = AsignarUsuarioBAL.GetEntityObjectByIdControl(AccesoControlInfo.Id)
                 Dim DtCustomerControl As DataTable = AsignarClienteBAL.GetEntityObjectByIdControl(AccesoControlInfo.Id)
