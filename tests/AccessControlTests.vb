@@ -112,6 +112,16 @@ Public Class AccessControlTests
                                                             Assert.That(f.BarButtonItemGuardar.Enabled, [Is].False)
                                                         End Sub)
         StringAssert.Contains("No cuenta con permiso", Driver.WithForm(Permissions("juan", True), "OK", Sub(f) Assert.That(f.Visible, [Is].False)))
+
+        ' Assignments that match no supplier any more show as empty grids.
+        Dim Sistemas = LORVAVEX.PROCNASA.Classes.CLS_USUARIO.GetUsuaurioByLogin_("ADMINSIS")
+        Dim Id = New BusinessLayer.CLS_AccessControl_BAL().Save(New EntityObjects.CLS_AccessControl_Info With {.IdUser = Sistemas.ID, .NameUser = Sistemas.Nombre})
+        Call New BusinessLayer.CLS_AsignarCliente_BAL().Save(New EntityObjects.CLS_AsignarCliente_Info With {.Email = "antes@proveedor.example", .IdAccessControl = Id})
+        SignInAs("ADMINSIS")
+        StringAssert.DoesNotContain("Load:", Driver.WithForm(Permissions("ADMINSIS", True), "", Sub(f)
+                                                                                                   Assert.That(f.GridViewProveedor.RowCount, [Is].EqualTo(0))
+                                                                                                   Assert.That(f.BarButtonItemGuardar.Enabled, [Is].False)
+                                                                                               End Sub))
     End Sub
 
 End Class

@@ -230,11 +230,12 @@ Public Class DocumentsTests
         Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "validanet-pcan")
         Dim Log = IO.Path.Combine(Folder, "args.log")
         IO.Directory.CreateDirectory(Folder)
-        ' ValidaNET as the program starts it, a script that records its arguments.
-        IO.File.WriteAllText(IO.Path.Combine(Folder, "ValidaNET"), String.Format("#!/bin/sh{0}echo ""$*"" > '{1}'{0}", vbLf, Log))
+        ' ValidaNET as the program starts it, a script that records its arguments, then its input.
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "ValidaNET"), String.Format("#!/bin/sh{0}{{ echo ""$*""; cat; }} > '{1}.part' && mv '{1}.part' '{1}'{0}", vbLf, Log))
         Process.Start("chmod", "+x " & IO.Path.Combine(Folder, "ValidaNET")).WaitForExit()
         Dim Started = StartedOnPath(Folder, Log, Sub() ReceivedInvoicesTests.Search("", Sub(f) f.CancelacionesPendientesBarButtonItem.PerformClick()))
-        Assert.That(Started, [Is].EqualTo(String.Format("{0} {1} PCAN 1", gUsuario.Login, gUsuario.Password)))
+        ' The password goes on the standard input, not on the command line.
+        Assert.That(Started, [Is].EqualTo(String.Format("{0} - PCAN 1{1}{2}", gUsuario.Login, vbLf, gUsuario.Password)))
     End Sub
 
 End Class

@@ -9,20 +9,26 @@ Imports LORVAVEX.PROCNASA.DataAccess
 Public Class PaidStatusAndSatTests
 
 #Region "Helpers"
-    Private Shared Paid, Cancelable, NotCancelable, Ppd, Pago As String
+    Private Shared Paid, Cancelable, NotCancelable, Ppd, Pago, PpdLost, PagoLost, Unreachable As String
 
     <OneTimeSetUp>
     Public Sub ImportInvoices()
         Call New ReceivedInvoicesTests().ImportInvoices()
         Paid = Cfdi.NewUUID : Cancelable = Cfdi.NewUUID : NotCancelable = Cfdi.NewUUID : Ppd = Cfdi.NewUUID : Pago = Cfdi.NewUUID
+        PpdLost = Cfdi.NewUUID : PagoLost = Cfdi.NewUUID : Unreachable = Cfdi.NewUUID
         Dim Import As New LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.Interfaces.CLS_ImportCFDBAL
         Import.ImportFile(Cfdi.Write(Paid, "4.0", "AAA010101AAA", "A", "301", Date.Today, 348D, "PUE"))
         Import.ImportFile(Cfdi.Write(Cancelable, "4.0", "BBB020202BBB", "B", "302", Date.Today, 116D, "PUE"))
         Import.ImportFile(Cfdi.Write(NotCancelable, "4.0", "BBB020202BBB", "B", "303", Date.Today, 116D, "PUE"))
         Import.ImportFile(Cfdi.Write(Ppd, "4.0", "AAA010101AAA", "A", "304", Date.Today, 2320D, "PPD"))
         Import.ImportFile(Cfdi.Write(Pago, "4.0", "AAA010101AAA", "", "10", Date.Today, 0D, "", New Dictionary(Of String, Decimal) From {{Ppd, 1000D}}))
+        Import.ImportFile(Cfdi.Write(PpdLost, "4.0", "AAA010101AAA", "A", "305", Date.Today, 116D, "PPD"))
+        Import.ImportFile(Cfdi.Write(PagoLost, "4.0", "AAA010101AAA", "", "12", Date.Today, 0D, "", New Dictionary(Of String, Decimal) From {{PpdLost, 116D}}))
+        Import.ImportFile(Cfdi.Write(Unreachable, "4.0", "AAA010101AAA", "A", "306", Date.Today, 116D, "PUE"))
+        SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET Email = 'sin arroba' WHERE UUID = @UUID", CONFIG.SystemConnectionString, {"@UUID"}, {Unreachable})
         For Each Status In {Tuple.Create(Cancelable, "Vigente", "Cancelable sin aceptación"), Tuple.Create(NotCancelable, "Vigente", "No cancelable"),
-                            Tuple.Create(Ppd, "Cancelado", "Cancelable sin aceptación"), Tuple.Create(Pago, "Cancelado", "Cancelable sin aceptación")}
+                            Tuple.Create(Ppd, "Cancelado", "Cancelable sin aceptación"), Tuple.Create(Pago, "Cancelado", "Cancelable sin aceptación"),
+                            Tuple.Create(PpdLost, "Cancelado", "Cancelable sin aceptación")}
             SqlHelper.ExecuteNonQuery("INSERT INTO SAT_EstatusCFDI (UUID, Estado, EsCancelable) VALUES (@UUID, @Estado, @EsCancelable)", CONFIG.SystemConnectionString,
                                       {"@UUID", "@Estado", "@EsCancelable"}, {Status.Item1, Status.Item2, Status.Item3})
         Next
@@ -87,6 +93,14 @@ Public Class PaidStatusAndSatTests
         StringAssert.Contains("1 comprobantes NO encontrados en el SAT.", Output)
         Assert.That(CBool(Invoice(Ppd)("IsCancelledSAT")), [Is].True)
         Assert.That(CBool(Invoice(Pago)("IsCancelled")), [Is].True)
+
+        ' A payment removed from the book after the search is skipped; the invoice is still checked.
+        StringAssert.Contains("1 comprobantes cancelados en SAT.", ReceivedInvoicesTests.Search("OK", Sub(f)
+                                                                                                    f.GridView1.SelectRow(f.GridView1.LocateByValue("UUID", PpdLost))
+                                                                                                    SqlHelper.ExecuteNonQuery("UPDATE eFact_ReceivedCFD SET NUM_DOC = -NUM_DOC WHERE UUID = @UUID", CONFIG.SystemConnectionString, {"@UUID"}, {PagoLost})
+                                                                                                    f.btnValidarContraSAT.PerformClick()
+                                                                                                End Sub))
+        Assert.That(CBool(Invoice(PpdLost)("IsCancelledSAT")), [Is].True)
     End Sub
 
     <Test>
@@ -97,14 +111,22 @@ Public Class PaidStatusAndSatTests
     <Test>
     Public Sub AcknowledgementMailReachesTheSuppliersContact()
         Dim Outbox = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "Outbox")
-        If IO.Directory.Exists(Outbox) Then IO.Directory.Delete(Outbox, True)
+        Dim Reports = IO.Path.Combine(Application.StartupPath, "Rpt")
+        For Each Folder In {Outbox, Reports}
+            If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        Next
         StringAssert.Contains("1 correos fueron enviados satisfactoriamente.", Click(Function(f) f.EnviaAcuseBarButtonItem, "OK", Paid))
 
         Dim Mail = IO.File.ReadAllText(IO.Directory.GetFiles(Outbox).Single)
         StringAssert.Contains("To: ventas@papelera.example", Mail)
         StringAssert.Contains("Acuse=20de=20recepci=C3=B3n=20de=20la=20factura=20A301", Mail)
         StringAssert.Contains("AcuseValidacion_" & Paid & ".PDF", Mail)
-        Assert.That(IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "Rpt")), [Is].Empty)
+        Assert.That(IO.Directory.GetFiles(Reports), [Is].Empty)
+
+        ' An address that cannot take mail is counted, and the other invoice's mail still goes.
+        Dim Output = Click(Function(f) f.EnviaAcuseBarButtonItem, "OK", Unreachable, Paid)
+        StringAssert.Contains("1 correos fueron enviados satisfactoriamente.", Output)
+        StringAssert.Contains("1 correos no fueron enviados.", Output)
     End Sub
 
 End Class

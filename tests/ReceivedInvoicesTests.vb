@@ -95,6 +95,12 @@ Public Class ReceivedInvoicesTests
                        f.SearchBarButtonItem1.PerformClick()
                        Assert.That(f.GridView1.IsFindPanelVisible, [Is].True)
                    End Sub)
+        ' A view restricted to a series: the grid shows only that series.
+        Driver.WithForm(New Forms.ReceivedInvoicesForm With {.ViewSeries = "'B'"}, "", Sub(f)
+                                                                                          f.SearchBarButtonItem.PerformClick()
+                                                                                          Dim Shown = Enumerable.Range(0, f.GridView1.RowCount).Select(Function(h) f.GridView1.GetDataRow(h)("FolioSeries").ToString)
+                                                                                          Assert.That(Shown, [Is].Not.Empty.And.All.EqualTo("B"))
+                                                                                      End Sub)
     End Sub
 
     <Test>

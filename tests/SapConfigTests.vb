@@ -41,6 +41,13 @@ Public Class SapConfigTests
         Driver.WithForm(Third, "", Sub(f) Assert.That(f.FormNameBarStaticItem.Caption, [Is].EqualTo(f.Name)))
         Assert.That(Boxes(Third)(2), [Is].EqualTo("300"))
         Assert.That(New BusinessLayer.CLS_SAPConfiguration_BAL().GetEntityObject(1).SAP_METHOD, [Is].EqualTo("ZVN_RECIBE"))
+
+        ' An empty required box is reported and nothing is saved.
+        StringAssert.Contains("No se encuentra el valor de campo UsarName", Driver.WithForm(New Forms.xFSAPConfig, "OK|OK", Sub(f)
+                                                                                                                          f.TextEditUserName.Text = ""
+                                                                                                                          f.BarButtonItemGuardar.PerformClick()
+                                                                                                                      End Sub))
+        Assert.That(New BusinessLayer.CLS_SAPConfiguration_BAL().GetEntityObject(1).SAP_USERNAME, [Is].EqualTo("RFCUSER"))
     End Sub
 
     <Test>

@@ -12,14 +12,17 @@ Public Class StartupTests
 #Region "Helpers"
     ''' <summary>
     ''' Runs the program with the arguments, answering its dialogs in turn; returns what the Driver
-    ''' wrote. The folder holds the program and its settings file (by default the tests' own).
+    ''' wrote. The folder holds the program and its settings file (by default the tests' own); Input
+    ''' is written to its standard input.
     ''' </summary>
-    Friend Shared Function RunProgram(ByVal Answers As String, ByVal Args As String, Optional ByVal Folder As String = Nothing) As String
-        Dim Info As New ProcessStartInfo("mono", "tests.exe " & Args) With {.UseShellExecute = False, .RedirectStandardOutput = True,
+    Friend Shared Function RunProgram(ByVal Answers As String, ByVal Args As String, Optional ByVal Folder As String = Nothing, Optional ByVal Input As String = "") As String
+        Dim Info As New ProcessStartInfo("mono", "tests.exe " & Args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True,
             .WorkingDirectory = If(Folder, TestContext.CurrentContext.TestDirectory)}
         Info.EnvironmentVariables("VALIDANET_ANSWERS") = Answers
         Info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using Child = Process.Start(Info)
+            Child.StandardInput.WriteLine(Input)
+            Child.StandardInput.Close()
             Dim Output = Child.StandardOutput.ReadToEndAsync()
             If Not Child.WaitForExit(120000) Then Child.Kill()
             Return Output.Result
@@ -59,6 +62,7 @@ Public Class StartupTests
 
         StringAssert.Contains("No existe el usuario", Output)
         StringAssert.DoesNotContain("Pregunta |", Output)
+        StringAssert.Contains("No existe el usuario", RunProgram("OK", "admin"))
     End Sub
 
     <Test>
@@ -75,6 +79,9 @@ Public Class StartupTests
     <Test>
     Public Sub CommandLineActionsOpenTheirForms()
         StringAssert.Contains("[FORM] xFSAPConfig ", RunProgram("close", "admin admin123 SAPCONFIG"))
+        StringAssert.Contains("[FORM] xFSAPConfig ", RunProgram("close|close", "admin admin123 SAPCONFIG FACT-C1,C2;"))
+        ' The password "-" is read from standard input, as "Cancelaciones pendientes" passes it.
+        StringAssert.Contains("[FORM] xFSAPConfig ", RunProgram("close", "admin - SAPCONFIG", Input:="admin123"))
         Dim Output = RunProgram("close|login:admin:admin123|OK", "admin admin123 PYOA")
         StringAssert.Contains("[FORM] XVAC100010 ", Output)
         StringAssert.Contains("La licencia de Facturak expiró", Output)

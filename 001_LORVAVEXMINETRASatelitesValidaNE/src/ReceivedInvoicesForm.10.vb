@@ -31,13 +31,13 @@ Partial Public Class ReceivedInvoicesForm
     Inherits LORVAVEX.MINETRA.WinForms.eBookGeneralRibbonForm
 
     Private Sub BarButtonItemVNERPREPO_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
-        ' Built before the outer Try, so an empty month editor throws out of the handler
-        ' before any SAP work starts.
-        Dim sFechaRecepcion As String = String.Format("{0}/{1}", GetMesNumber(Me.MonthBarEditItem.EditValue.ToString()), CInt(Me.YearBarEditItem.EditValue))
         ' Tracks the row in progress so the outer catch can write its audit entry against the
         ' invoice that was being sent when processing stopped.
         Dim RowIndex As Integer = 0
         Try
+            ' Built inside the outer Try, so an empty month or year editor is reported by its
+            ' Catch before any SAP work starts.
+            Dim sFechaRecepcion As String = String.Format("{0}/{1}", GetMesNumber(Me.MonthBarEditItem.EditValue.ToString()), CInt(Me.YearBarEditItem.EditValue))
             Dim errMsg As String = String.Empty
             ' An empty selection stops here, before the SAP configuration is read or any
             ' destination is registered.
@@ -97,6 +97,7 @@ Partial Public Class ReceivedInvoicesForm
                     Try
                         errMsg = String.Empty
                         errMsgDoc = String.Empty
+                        estatus = String.Empty
                         RowIndex = i
 
                         ' The filter expects a numeric num_doc and a matching row. If no row
@@ -136,12 +137,13 @@ Partial Public Class ReceivedInvoicesForm
                                 UtilApp.WriteTxtFile("Se obtuvo el LOG:")
                                 For Each dtResult As DataTable In result.Tables
                                     UtilApp.WriteTxtFile("Tabla:" & dtResult.TableName)
+                                    ' An empty table has no text to keep.
+                                    If dtResult.Rows.Count = 0 Then Continue For
                                     ''obtengo los valores que me interesan
                                     For j As Integer = 0 To dtResult.Columns.Count - 1
                                         ' Only the first column of the first row is kept,
                                         ' because of the Exit For. With several tables, the
-                                        ' last table's value wins. An empty table throws here,
-                                        ' and the message goes to errMsg.
+                                        ' last table's value wins.
                                         errMsgDoc = dtResult.Rows(0)(dtResult.Columns(j)).ToString()
                                         UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", dtResult.Columns(j).ToString(), dtResult.Rows(0)(dtResult.Columns(j)).ToString()))
                                         Exit For
@@ -240,7 +242,7 @@ Partial Public Class ReceivedInvoicesForm
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 UtilApp.WriteTxtFile("msg2: " & ex.Message)
-                objBitacoraInterfaseVNERP = LoadBitacoraInterfase("Intento de envio a interrfase", CType(Me.TempGridCheckMarksSelection.GetSelectedRow(RowIndex), DataRowView)("Referencia"), CType(Me.TempGridCheckMarksSelection.GetSelectedRow(RowIndex), DataRowView)("UUID"), sFechaRecepcion, "", Nothing, ex.Message)
+                objBitacoraInterfaseVNERP = LoadBitacoraInterfase("Intento de envio a interrfase", CType(Me.TempGridCheckMarksSelection.GetSelectedRow(RowIndex), DataRowView)("Referencia").ToString(), CType(Me.TempGridCheckMarksSelection.GetSelectedRow(RowIndex), DataRowView)("UUID").ToString(), sFechaRecepcion, "", Nothing, ex.Message)
                 balBitacoraInterfaseVNERP.Save(objBitacoraInterfaseVNERP)
             Finally
                 ''realizo la desconexión del destino configurado
@@ -248,6 +250,7 @@ Partial Public Class ReceivedInvoicesForm
                 UtilApp.WriteTxtFile("Se quitó el destino: " & destinationName)
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 

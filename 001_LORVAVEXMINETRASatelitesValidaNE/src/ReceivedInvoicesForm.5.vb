@@ -88,12 +88,6 @@ Partial Public Class ReceivedInvoicesForm
 
             _paymentsTable = (New Facturak.BusinessLayer.Complementos.CLS_RecepcionPagosBAL).GetComprobantesByUUIDs(contrib, Facturak.CLS_ComprobanteInfo.eCFDDirection.CfdRecibidos)
 
-            Dim dv As DataView = New DataView(DT)
-
-            dv.Sort = "FolioSeries,FolioNumber"
-
-            If Me.ViewSeries <> "" Then dv.RowFilter = String.Format("FolioSeries in ({0})", Me.ViewSeries)
-
             'Eliminar los Pagos de la tabla que carga las facturas del año y mes seleccionado
             For Each r As DataRow In Pendientes09
                 DT.Rows.Remove(r)
@@ -162,6 +156,14 @@ Partial Public Class ReceivedInvoicesForm
             ds.Relations.Add(relPagos)
 
             Dim TableComprobante As DataTable = ds.Tables("Compr")
+            ' The grid shows the table's own view (set once the table is in the DataSet, which
+            ' renews that view): sorted, and restricted to the view's series.
+            Dim dv As DataView = TableComprobante.DefaultView
+
+            dv.Sort = "FolioSeries,FolioNumber"
+
+            If Me.ViewSeries <> "" Then dv.RowFilter = String.Format("FolioSeries in ({0})", Me.ViewSeries)
+
             LoadUserPermissionsBuzon(TableComprobante)
             Me.GridControl1.DataSource = ds.Tables("Compr")
 
@@ -325,11 +327,10 @@ Partial Public Class ReceivedInvoicesForm
                         Hist.ComprobanteBookId = ComprobanteBookId
                         Hist.ComprobanteId = ComprobanteId
                         Hist.UUID = Comprobante.UUID
-                        ' The history entry is inserted before Guardado is checked, so it is
-                        ' written whatever the save returned. Only the grid row update depends on
-                        ' Guardado > 0.
-                        Historial.Insert(Hist)
+                        ' The history entry and the grid row update are written only when the
+                        ' status was saved (Guardado > 0).
                         If Guardado > 0 Then
+                            Historial.Insert(Hist)
                             ' Scheduled and paid are kept exclusive on the grid row: setting one
                             ' clears the other.
                             TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("IsProgramado") = 1
@@ -408,8 +409,8 @@ Partial Public Class ReceivedInvoicesForm
                         Hist.ComprobanteBookId = ComprobanteBookId
                         Hist.ComprobanteId = ComprobanteId
                         Hist.UUID = Comprobante.UUID
-                        Historial.Insert(Hist)
                         If Guardado > 0 Then
+                            Historial.Insert(Hist)
                             TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("IsPaid") = 1
                             TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Nombre") = Hist.Estatus
                             TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("IsProgramado") = 0
@@ -479,8 +480,8 @@ Partial Public Class ReceivedInvoicesForm
                     Hist.ComprobanteBookId = ComprobanteBookId
                     Hist.ComprobanteId = ComprobanteId
                     Hist.UUID = Comprobante.UUID
-                    Historial.Insert(Hist)
                     If Guardado > 0 Then
+                        Historial.Insert(Hist)
                         TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("IsProgramado") = 0
                         TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Nombre") = ""
                         TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("IsPaid") = 0

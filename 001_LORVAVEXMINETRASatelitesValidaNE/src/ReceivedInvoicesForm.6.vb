@@ -355,6 +355,11 @@ Partial Public Class ReceivedInvoicesForm
 
 
             oCompInfo = oCom.GetComprobante(dtPRow("PUUID").ToString, "eFact_ReceivedCFD")
+            ' A receipt no longer in the received book is skipped.
+            If oCompInfo Is Nothing Then
+                oCompInfo = New CLS_ComprobanteInfo
+                Continue For
+            End If
 
 
             ' Receipts are queried with a total of 0, unlike invoices, which send the total read
@@ -400,7 +405,9 @@ Partial Public Class ReceivedInvoicesForm
                     oCompInfo = oCom.GetComprobante(oCompInfo.UUID, "eFact_ReceivedCFD")
                     ActualizaEstad = oCompInfo.IsCancelled
                     ' EstadOriginal stays False in this method, so ActualizaEnGuardata runs only
-                    ' when the receipt reads back as cancelled after saving.
+                    ' when the receipt reads back as cancelled after saving; otherwise no Guardata
+                    ' state, not an earlier document's, is saved with it.
+                    seActualizoEnGuardata = False
                     If EstadOriginal <> ActualizaEstad Then
                         ActualizaEnGuardata(oCompInfo)
                     End If
@@ -500,10 +507,10 @@ Partial Public Class ReceivedInvoicesForm
                             dHisInfo.ComprobanteId = dRowSel
                             dHisInfo.UUID = Comprobante.UUID
 
-                            ' The history row is inserted whatever UpdateStatusPagado2 returned.
-                            ' Only the grid cell update depends on ret.
-                            dHisB.Insert(dHisInfo)
+                            ' The history row, like the grid cell update, is written only when
+                            ' UpdateStatusPagado2 saved the status (ret > 0).
                             If ret > 0 Then
+                                dHisB.Insert(dHisInfo)
                                 ' Writes the new state name into the bound row so the grid shows
                                 ' it without reloading.
                                 TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("Nombre") = dHisInfo.Estatus

@@ -163,7 +163,7 @@ Partial Public Class ReceivedInvoicesForm
                 If Proyect Is Nothing Then
                     Proyect = License.GetProject(IdGuardataProject)
                 End If
-                ConnectionString = SqlHelper.BuildSQLConnectionString(Proyect.EbookServer, Proyect.EbookUser, Proyect.EbookPassword, Proyect.EbookDatabase)
+                If Proyect IsNot Nothing Then ConnectionString = SqlHelper.BuildSQLConnectionString(Proyect.EbookServer, Proyect.EbookUser, Proyect.EbookPassword, Proyect.EbookDatabase)
                 Dim _CLS_Interface2Guardata As New CLS_Interface2Guardata
                 If Proyect IsNot Nothing AndAlso Proyect.Id > 0 Then
                     If MessageBox.Show(String.Format("¿Desea enviar al proyecto de guardata la(s) [{0}] factura(s) seleccionada(s)?", TempGridCheckMarksSelection.SelectedCount), "Seleccione una opción", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
@@ -366,13 +366,13 @@ Partial Public Class ReceivedInvoicesForm
                         gMaestraInfo.Cancelado = True
                         gMaestraInfo.Informacion = "Cancelado"
                         gMaestraBAL.Save(gMaestraInfo, Nothing, Nothing, ConnectionString)
-                        Call CLS_BitacoraBAL.PushBitacora("Canceladas", String.Format("{0}{1}.xml", gMaestraInfo.Serie, gMaestraInfo.Folio), "", 0, "Válido", gMaestraInfo.Origen, "")
+                        Call CLS_BitacoraBAL.PushBitacora("Canceladas", String.Format("{0}{1}.xml", gMaestraInfo.Serie, gMaestraInfo.Folio), "", 0, "Cancelada OK", gMaestraInfo.Origen, "")
                         CanceladoEnGuardata = True
                     Else
                         gMaestraInfo.Cancelado = False
                         gMaestraInfo.Informacion = "Documento Valido."
                         gMaestraBAL.Save(gMaestraInfo, Nothing, Nothing, ConnectionString)
-                        Call CLS_BitacoraBAL.PushBitacora("Envío a Guardata", String.Format("{0}{1}.xml", gMaestraInfo.Serie, gMaestraInfo.Folio), "", 0, "Cancelada OK", gMaestraInfo.Origen, "")
+                        Call CLS_BitacoraBAL.PushBitacora("Envío a Guardata", String.Format("{0}{1}.xml", gMaestraInfo.Serie, gMaestraInfo.Folio), "", 0, "Válido", gMaestraInfo.Origen, "")
                         CanceladoEnGuardata = False
                     End If
                 ElseIf ComprobanteInfo.IsCancelled Then
@@ -463,7 +463,7 @@ Partial Public Class ReceivedInvoicesForm
 
                             Dim EnableUpload As Boolean = True
                             ' Answering No keeps the stored PDF and nothing is saved.
-                            If Not String.IsNullOrEmpty(newOperacionInfo.PDFFile) Then
+                            If newOperacionInfo IsNot Nothing AndAlso Not String.IsNullOrEmpty(newOperacionInfo.PDFFile) Then
                                 Dim response As Integer = MessageBox.Show("La factura seleccionada ya tiene un archivo pdf. ¿Desea reemplazarlo?", "Pregunta", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                                 If response = Windows.Forms.DialogResult.No Then
                                     EnableUpload = False

@@ -34,105 +34,110 @@ Partial Public Class ReceivedInvoicesForm
                 Return
             End If
             For i As Integer = 0 To TempGridCheckMarksSelection.SelectedCount - 1
-                If IsDBNull(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("UUID")) = False Then
-                    UUID = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("UUID").ToString
-                    Dim dtResultDetail As DataTable = Facturak.BusinessLayer.Interfaces.CLS_ImportCFDBAL.GetImportCFDXMLTableByUUID(UUID)
-                    If dtResultDetail.Rows.Count < 1 Then
-                        TotalError += 1
-                        Continue For
-                    End If
+                Try
+                    If IsDBNull(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("UUID")) = False Then
+                        UUID = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("UUID").ToString
+                        Dim dtResultDetail As DataTable = Facturak.BusinessLayer.Interfaces.CLS_ImportCFDBAL.GetImportCFDXMLTableByUUID(UUID)
+                        If dtResultDetail.Rows.Count < 1 Then
+                            TotalError += 1
+                            Continue For
+                        End If
 
-                    Dim dtrResult() As DataRow = dtResultDetail.Select(String.Format("UUID = '{0}' AND Imported = 1", UUID), "", DataViewRowState.CurrentRows)
-                    Dim CompanyInfo As CoreFoundation.eBook.EntityObjects.DefaultBooks.CLS_CompaniaInfo = (New CoreFoundation.eBook.BusinessLayer.DefaultBooks.CLS_CompaniaBAL).GetCompaniaInfo()
-                    Dim ConfigInfo As CoreFoundation.Estuder.EntityObjects.CLS_EstuderConfigurationInfo = (New CoreFoundation.Estuder.BusinessLayer.CLS_ClientConfiguration).GetConfig()
-                    Dim SupplierBAL As New CoreFoundation.eBook.BusinessLayer.DefaultBooks.CLS_SupplierBAL
-                    Dim SupplierRFC As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorRFC").ToString
-                    Dim SupplierName As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorName").ToString
-                    Dim FolioSeries As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("FolioSeries").ToString
-                    Dim FolioNumber As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("FolioNumber").ToString
-                    Dim EmailTemplateBAL As New CoreFoundation.eBook.BusinessLayer.InternalBooks.CLS_EmailTemplate
-                    Dim EmailTemplateInfo = EmailTemplateBAL.GetEmailTemplate("ResultSupplierEmail")
-                    If String.IsNullOrEmpty(SupplierRFC) = False Then
-                        Dim SupplierEmail As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Email").ToString
-                        If EmailTemplateInfo Is Nothing = False Then
-                            If EmailTemplateInfo.Id > 0 AndAlso String.IsNullOrEmpty(SupplierEmail) = False Then
+                        Dim dtrResult() As DataRow = dtResultDetail.Select(String.Format("UUID = '{0}' AND Imported = 1", UUID), "", DataViewRowState.CurrentRows)
+                        Dim CompanyInfo As CoreFoundation.eBook.EntityObjects.DefaultBooks.CLS_CompaniaInfo = (New CoreFoundation.eBook.BusinessLayer.DefaultBooks.CLS_CompaniaBAL).GetCompaniaInfo()
+                        Dim ConfigInfo As CoreFoundation.Estuder.EntityObjects.CLS_EstuderConfigurationInfo = (New CoreFoundation.Estuder.BusinessLayer.CLS_ClientConfiguration).GetConfig()
+                        Dim SupplierBAL As New CoreFoundation.eBook.BusinessLayer.DefaultBooks.CLS_SupplierBAL
+                        Dim SupplierRFC As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorRFC").ToString
+                        Dim SupplierName As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorName").ToString
+                        Dim FolioSeries As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("FolioSeries").ToString
+                        Dim FolioNumber As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("FolioNumber").ToString
+                        Dim EmailTemplateBAL As New CoreFoundation.eBook.BusinessLayer.InternalBooks.CLS_EmailTemplate
+                        Dim EmailTemplateInfo = EmailTemplateBAL.GetEmailTemplate("ResultSupplierEmail")
+                        If String.IsNullOrEmpty(SupplierRFC) = False Then
+                            Dim SupplierEmail As String = DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Email").ToString
+                            If EmailTemplateInfo Is Nothing = False Then
+                                If EmailTemplateInfo.Id > 0 AndAlso String.IsNullOrEmpty(SupplierEmail) = False Then
 
-                                Dim aMail() As String = Split(SupplierEmail, ";")
-                                Dim SupplierEmailList As New List(Of String)
+                                    Dim aMail() As String = Split(SupplierEmail, ";")
+                                    Dim SupplierEmailList As New List(Of String)
 
-                                If aMail IsNot Nothing AndAlso aMail.Length > 0 Then
-                                    For Each se As String In aMail
-                                        SupplierEmailList.Add(se)
-                                    Next
-
-                                    Dim UserSupplierBAL As New CoreFoundation.eBook.BusinessLayer.DefaultBooks.EndUserSupplier
-                                    Dim ContactBE As New CoreFoundation.eBook.EntityObjects.DefaultBooks.CLS_ContactUserInfo
-                                    If String.IsNullOrEmpty(CStr(IIf(IsDBNull(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave")) = True, "", DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave")))) = False Then
-                                        ContactBE = UserSupplierBAL.GetContactInfoByClaveSupplier(CInt(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave").ToString.Trim()))
-                                    Else
-                                        ContactBE = Nothing
-                                    End If
-
-                                    EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@ResultTable}", oImportBAL.CreateHTMLResultBody(dtrResult)).Replace("{@CompanyName}", CompanyInfo.RazonSocial)
-                                    EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@EmisorRFC}", SupplierRFC)
-                                    EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@EmisorRazonSocial}", SupplierName)
-                                    EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@FolioNumber}", FolioNumber)
-                                    EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@FolioSerie}", FolioSeries)
-                                    EmailTemplateInfo.Subject = EmailTemplateInfo.Subject.Replace("{@FolioNumber}", FolioNumber)
-                                    EmailTemplateInfo.Subject = EmailTemplateInfo.Subject.Replace("{@FolioSerie}", FolioSeries)
-                                    If Not IsNothing(ContactBE) Then
-                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@UserName}", ContactBE.UserName)
-                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@Password}", ContactBE.Password)
-                                    Else
-                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@UserName}", "")
-                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@Password}", "")
-                                    End If
-
-                                    Dim FileToDelete As New List(Of String)
-                                    Try
-                                        ' Generar acuse
-                                        Dim rptBAL As New CoreFoundation.eBook.BusinessLayer.CLS_ReportBAL
-                                        Dim ResultReport As CoreFoundation.eBook.EntityObjects.CLS_ReportInfo = rptBAL.GetReport("GetImportResultCFD")
-                                        Dim Parameters As Hashtable = New Hashtable()
-                                        Parameters.Add("@RFCEMISOR", SupplierRFC)
-                                        Parameters.Add("@UUID", UUID)
-
-                                        Dim ReportPath As String = String.Format("{0}\Rpt", Application.StartupPath)
-                                        If Not IO.Directory.Exists(ReportPath) Then
-                                            IO.Directory.CreateDirectory(ReportPath)
-                                        End If
-                                        Dim ReportFileName As String = rptBAL.GetRPTFilePath(ReportPath, ResultReport.Id)
-                                        Dim fileName As String = String.Format("AcuseValidacion_{0}.PDF", UUID)
-                                        Dim ReportFile As String = String.Format("{0}\{1}", ReportPath, fileName)
-                                        Using eReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = WinForms.eBook.CLS_Report.LoadRPT(ReportFileName, Parameters, PROCNASA.GLOBAL.CONFIG.SystemConnectionString)
-                                            eReport.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, ReportFile)
-                                        End Using
-                                        FileToDelete.Add(ReportFile)
-                                    Catch ex As Exception
-
-                                    End Try
-                                    Dim SmtpInfo = (ConfigInfo)
-                                    If FileToDelete.Count > 0 Then
-                                        PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, FileToDelete, SmtpInfo.SmtpSSL)
-                                    Else
-                                        PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, Nothing, SmtpInfo.SmtpSSL)
-                                    End If
-                                    SmtpInfo = Nothing
-
-                                    'Borrar archivos 
-                                    Try
-                                        For Each FileDeleteName In FileToDelete
-                                            IO.File.Delete(FileDeleteName)
+                                    If aMail IsNot Nothing AndAlso aMail.Length > 0 Then
+                                        For Each se As String In aMail
+                                            SupplierEmailList.Add(se)
                                         Next
-                                    Catch ex As Exception
 
-                                    End Try
-                                    TotalSuccess += 1
+                                        Dim UserSupplierBAL As New CoreFoundation.eBook.BusinessLayer.DefaultBooks.EndUserSupplier
+                                        Dim ContactBE As New CoreFoundation.eBook.EntityObjects.DefaultBooks.CLS_ContactUserInfo
+                                        If String.IsNullOrEmpty(CStr(IIf(IsDBNull(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave")) = True, "", DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave")))) = False Then
+                                            ContactBE = UserSupplierBAL.GetContactInfoByClaveSupplier(CInt(DirectCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("EmisorClave").ToString.Trim()))
+                                        Else
+                                            ContactBE = Nothing
+                                        End If
+
+                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@ResultTable}", oImportBAL.CreateHTMLResultBody(dtrResult)).Replace("{@CompanyName}", CompanyInfo.RazonSocial)
+                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@EmisorRFC}", SupplierRFC)
+                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@EmisorRazonSocial}", SupplierName)
+                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@FolioNumber}", FolioNumber)
+                                        EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@FolioSerie}", FolioSeries)
+                                        EmailTemplateInfo.Subject = EmailTemplateInfo.Subject.Replace("{@FolioNumber}", FolioNumber)
+                                        EmailTemplateInfo.Subject = EmailTemplateInfo.Subject.Replace("{@FolioSerie}", FolioSeries)
+                                        If Not IsNothing(ContactBE) Then
+                                            EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@UserName}", ContactBE.UserName)
+                                            EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@Password}", ContactBE.Password)
+                                        Else
+                                            EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@UserName}", "")
+                                            EmailTemplateInfo.Body = EmailTemplateInfo.Body.Replace("{@Password}", "")
+                                        End If
+
+                                        Dim FileToDelete As New List(Of String)
+                                        Try
+                                            ' Generar acuse
+                                            Dim rptBAL As New CoreFoundation.eBook.BusinessLayer.CLS_ReportBAL
+                                            Dim ResultReport As CoreFoundation.eBook.EntityObjects.CLS_ReportInfo = rptBAL.GetReport("GetImportResultCFD")
+                                            Dim Parameters As Hashtable = New Hashtable()
+                                            Parameters.Add("@RFCEMISOR", SupplierRFC)
+                                            Parameters.Add("@UUID", UUID)
+
+                                            Dim ReportPath As String = String.Format("{0}\Rpt", Application.StartupPath)
+                                            If Not IO.Directory.Exists(ReportPath) Then
+                                                IO.Directory.CreateDirectory(ReportPath)
+                                            End If
+                                            Dim ReportFileName As String = rptBAL.GetRPTFilePath(ReportPath, ResultReport.Id)
+                                            Dim fileName As String = String.Format("AcuseValidacion_{0}.PDF", UUID)
+                                            Dim ReportFile As String = String.Format("{0}\{1}", ReportPath, fileName)
+                                            Using eReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = WinForms.eBook.CLS_Report.LoadRPT(ReportFileName, Parameters, PROCNASA.GLOBAL.CONFIG.SystemConnectionString)
+                                                eReport.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, ReportFile)
+                                            End Using
+                                            FileToDelete.Add(ReportFile)
+                                        Catch ex As Exception
+
+                                        End Try
+                                        Dim SmtpInfo = (ConfigInfo)
+                                        If FileToDelete.Count > 0 Then
+                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, FileToDelete, SmtpInfo.SmtpSSL)
+                                        Else
+                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, Nothing, SmtpInfo.SmtpSSL)
+                                        End If
+                                        SmtpInfo = Nothing
+
+                                        'Borrar archivos 
+                                        Try
+                                            For Each FileDeleteName In FileToDelete
+                                                IO.File.Delete(FileDeleteName)
+                                            Next
+                                        Catch ex As Exception
+
+                                        End Try
+                                        TotalSuccess += 1
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
+                Catch ex As Exception
+                    ' A failing invoice (its mail, its supplier key) is counted and the next one goes on.
+                    TotalError += 1
+                End Try
             Next
             If String.IsNullOrEmpty(UUID) = False Then
                 Dim cSuccess As Integer = TotalSuccess
@@ -182,7 +187,10 @@ Partial Public Class ReceivedInvoicesForm
 
                 If m_SplashScreenMgr.IsSplashFormVisible Then m_SplashScreenMgr.CloseWaitForm()
 
-                Diagnostics.Process.Start("ValidaNET", String.Format("{0} {1} PCAN {2}", gUsuario.Login, gUsuario.Password, 1))
+                ' The password goes on the new process' standard input ("-"), not on its command line.
+                Dim oP As Process = Diagnostics.Process.Start(New ProcessStartInfo("ValidaNET", String.Format("{0} {1} PCAN {2}", gUsuario.Login, "-", 1)) With {.UseShellExecute = False, .RedirectStandardInput = True})
+                oP.StandardInput.WriteLine(gUsuario.Password)
+                oP.StandardInput.Close()
             Catch ex As Exception
                 MessageBox.Show($"CancelacionesPendientesBarButtonItem_ItemClick: {ex.Message}", "Información", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally
@@ -205,7 +213,8 @@ Partial Public Class ReceivedInvoicesForm
                         strAgrupaciones &= String.Format("{0},", fila("IdAgrupacion"))
                     Next
                     strAgrupaciones = strAgrupaciones.Substring(0, strAgrupaciones.Length - 1)
-                    dsComprobantes.DefaultView.RowFilter = String.Format("AgrupacionId In ({0})", strAgrupaciones)
+                    ' Added to the view's series restriction, if any.
+                    dsComprobantes.DefaultView.RowFilter = String.Format("{0}AgrupacionId In ({1})", If(dsComprobantes.DefaultView.RowFilter = "", "", dsComprobantes.DefaultView.RowFilter & " AND "), strAgrupaciones)
                 End If
             End If
         Catch ex As Exception

@@ -18,12 +18,12 @@ Partial Public Class ReceivedInvoicesForm
     ''' </summary>
     Private Sub BarButtonItemInterfaseVNERP_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        ' This is built outside every Try, so a failure here is not handled by this method.
-        Dim MesAnio = $"{GetMesNumber(MonthBarEditItem.EditValue.ToString)}/{CInt(YearBarEditItem.EditValue)}"
         ' The outer catch logs against the row at this index. It stays 0 when the failure happens
         ' before the loop, so the first selected invoice gets that entry.
         Dim SelectedRowIdx As Integer = 0
         Try
+            ' Built inside the outer Try, so an empty month or year editor is handled by its Catch.
+            Dim MesAnio = $"{GetMesNumber(MonthBarEditItem.EditValue.ToString)}/{CInt(YearBarEditItem.EditValue)}"
             Dim ErrMsg As String = String.Empty
             If TempGridCheckMarksSelection.SelectedCount = 0 Then
                 MessageBox.Show("No se ha seleccionado ninguna Factura para Validar.")
@@ -79,6 +79,7 @@ Partial Public Class ReceivedInvoicesForm
                     Try
                         ResultMessage = String.Empty
                         ErrMsg = String.Empty
+                        ESTATUSMSG = String.Empty
                         SelectedRowIdx = idx
 
                         ' num_doc goes into the filter unquoted, so it must be numeric. If no XML
@@ -118,11 +119,12 @@ Partial Public Class ReceivedInvoicesForm
                             If dt IsNot Nothing Then
                                 UtilApp.WriteTxtFile($"Se obtuvo el LOG:")
                                 ' Exit For stops after the first column, so each table gives only
-                                ' the first column of its first row. ErrMsg ends up holding the
-                                ' value from the last table, and that is the text reported when
-                                ' ESTATUS is "ER".
+                                ' the first column of its first row (an empty table gives none).
+                                ' ErrMsg ends up holding the value from the last table, and that
+                                ' is the text reported when ESTATUS is "ER".
                                 For Each table As DataTable In dt.Tables
                                     UtilApp.WriteTxtFile($"Tabla:{table.TableName}")
+                                    If table.Rows.Count = 0 Then Continue For
                                     For col = 0 To table.Columns.Count - 1
                                         ErrMsg = table.Rows.Item(0).Item(table.Columns(col)).ToString
                                         UtilApp.WriteTxtFile($"Column: {table.Columns(col).ToString}, Value:{table.Rows.Item(0).Item(table.Columns(col)).ToString}")

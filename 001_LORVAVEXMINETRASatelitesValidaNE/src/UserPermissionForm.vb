@@ -244,8 +244,10 @@ Public Class UserPermissionForm
                     AsignarClienteBAL.Save(AsignarClienteInfo)
                 Next
 
-                ' The commit happens only inside this branch.
+                ' The commit happens only inside this branch; without an id the deletes are rolled back.
                 SqlHelper.CHKConnections.CloseWithCommit()
+            Else
+                SqlHelper.CHKConnections.CloseWithRollBack()
             End If
             Return iddAccessControl
 
@@ -285,13 +287,14 @@ Public Class UserPermissionForm
                     End If
                     If AsignarCliente IsNot Nothing Then
                         ' View mode rebinds each grid to a new table holding only the assigned
-                        ' rows. This replaces the full tables bound during Load.
-                        GridControlProveedor.DataSource = rFilterClient.CopyToDataTable()
+                        ' rows (empty when none is loaded). This replaces the full tables bound
+                        ' during Load.
+                        GridControlProveedor.DataSource = If(rFilterClient.Count > 0, rFilterClient.CopyToDataTable(), DtClientMinetra.Clone())
                     Else
                         GridControlProveedor.DataSource = Nothing
                     End If
                     If AsignarUsuario IsNot Nothing Then
-                        GridControlAsignarCorreo.DataSource = rFilterUser.CopyToDataTable()
+                        GridControlAsignarCorreo.DataSource = If(rFilterUser.Count > 0, rFilterUser.CopyToDataTable(), DtUserMinetra.Clone())
                     Else
                         GridControlAsignarCorreo.DataSource = Nothing
                     End If

@@ -41,6 +41,7 @@ Public Class xFSAPConfig
             End If
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Public Sub LoadSAPConfig()
@@ -87,6 +88,7 @@ Public Class xFSAPConfig
                 .SAP_METHOD = MethodSAPTextEdit.Text
             End With
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub xFSAPConfig_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -107,7 +109,7 @@ Public Class xFSAPConfig
                 MessageBox.Show("Configuración se guardo satisfactoriamente.")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

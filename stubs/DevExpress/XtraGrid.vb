@@ -463,7 +463,9 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim ds = TryCast(source, DataSet)
             If ds IsNot Nothing Then source = If(ds.Tables.Count > 0, ds.Tables(0), Nothing)
             If TypeOf source Is DataTable Then
-                _dv = New DataView(DirectCast(source, DataTable))
+                ' A table shows as its DefaultView does: that view's row filter and sort.
+                Dim t = DirectCast(source, DataTable)
+                _dv = New DataView(t, t.DefaultView.RowFilter, t.DefaultView.Sort, DataViewRowState.CurrentRows)
             ElseIf TypeOf source Is DataView Then
                 _dv = DirectCast(source, DataView)
             ElseIf TypeOf source Is IListSource Then

@@ -18,7 +18,7 @@ Partial Class MyApplication
     Dim ClientStream As NamedPipeClientStream
 
     ''' <summary>
-    ''' Any exception in this handler is discarded, and startup continues to the main form.
+    ''' Any exception in this handler is shown, and startup continues to the main form.
     ''' </summary>
     Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
         Try
@@ -45,10 +45,13 @@ Partial Class MyApplication
 
             If LORVAVEX.PROCNASA.GLOBAL.gUsuario Is Nothing OrElse LORVAVEX.PROCNASA.GLOBAL.gUsuario.Login.Trim = "" Then
                 If e.CommandLine.Count > 0 Then
-                    ' Argument 0 is the login and argument 1 goes with it to the existence check.
-                    ' Argument 2, if present, names the action, and arguments 3 onward become
-                    ' OptionParameters.
-                    If CLS_USUARIO.ExistUsuario_(e.CommandLine.Item(0), e.CommandLine.Item(1)) Then
+                    ' Argument 0 is the login and argument 1 (empty when missing) goes with it to
+                    ' the existence check; "-" reads it from standard input, where "Cancelaciones
+                    ' pendientes" writes it. Argument 2, if present, names the action, and
+                    ' arguments 3 onward become OptionParameters.
+                    Dim Password As String = If(e.CommandLine.Count > 1, e.CommandLine.Item(1), "")
+                    If Password = "-" Then Password = Console.In.ReadLine()
+                    If CLS_USUARIO.ExistUsuario_(e.CommandLine.Item(0), Password) Then
                         LORVAVEX.PROCNASA.GLOBAL.gUsuario = CLS_USUARIO.GetUsuaurioByLogin_(e.CommandLine.Item(0))
                     Else
                         MessageBox.Show("No existe el usuario", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -73,7 +76,7 @@ Partial Class MyApplication
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(String.Format("MyApplication_Startup: {0}", ex.Message))
         End Try
 
     End Sub
@@ -91,6 +94,8 @@ Partial Class MyApplication
                         If OptionParameters(0).IndexOf("-") > 0 Then
                             Dim myListaDirectorios As String() = OptionParameters(0).Split(";")
                             For Each item In myListaDirectorios
+                                ' A segment without "-", such as the empty one after a trailing ";", is skipped.
+                                If item.IndexOf("-") < 0 Then Continue For
                                 todoLosProcesos = IIf(todoLosProcesos = "", item.Split("-")(0), todoLosProcesos & "," & item.Split("-")(0))
                                 Dim myListaInfo As String() = item.Split("-")(1).Split(",")
                                 For Each data As String In myListaInfo

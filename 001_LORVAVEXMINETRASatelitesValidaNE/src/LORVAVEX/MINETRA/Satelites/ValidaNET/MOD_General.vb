@@ -64,7 +64,9 @@ Module MOD_General
             AddHandler zBAL.ProgressPercent, AddressOf ProgressPerce
             zBAL.ExecuteAssemblyBookStructure()
         Catch ex As Exception
-            SendMessage(String.Format("[ERROR]:{0}", ex.Message))
+            If namedPipeClientStream IsNot Nothing AndAlso namedPipeClientStream.IsConnected Then SendMessage(String.Format("[ERROR]:{0}", ex.Message))
+        Finally
+            If namedPipeClientStream IsNot Nothing Then namedPipeClientStream.Dispose()
         End Try
     End Sub
 
