@@ -126,7 +126,7 @@ Public Class DataLayerTests
         DAL.CreatefGetNumericValueString()
         Dim Owner = "R" & Guid.NewGuid.ToString("N").Substring(0, 11).ToUpper
         Dim Info As New CLS_DigitalDocumentsInfo With {.ClavePropietario = Owner, .NoControl = "F-00123", .ClavePadre = "FactRecibidas", .ClaveDocto = "PDF", .FileFullName = File}
-        DAL.Insert(Info)
+        Assert.That(DAL.Insert(Info), [Is].EqualTo(Info.Id).And.GreaterThan(0))
 
         Dim Found = DAL.GetDigitalDocumentsList(Owner, "A123", "FactRecibidas")
         Assert.That(Found.Rows.Count, [Is].EqualTo(1))

@@ -127,7 +127,7 @@ Public Class CLS_HistorialEstatusPagadoDAL
             End With
 
         Catch ex As Exception
-
+            Throw New Exception(ex.Message)
         End Try
 
         Return Result

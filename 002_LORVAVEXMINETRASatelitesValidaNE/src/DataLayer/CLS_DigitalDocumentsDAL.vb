@@ -166,6 +166,7 @@ Public Class CLS_DigitalDocumentsDAL
 
                 'Write File to Database
                 Me.InsertDocumentFileToDb(DocumentInfo)
+                Return ConsecIns
             Else
                 Throw New Exception("No recibí los parámetros para realizar esta operación.")
             End If
@@ -272,20 +273,20 @@ Public Class CLS_DigitalDocumentsDAL
                             IdFileAttach = ListFilesAttached(0).Id
                         End If
 
-                        Dim FileStr As New IO.FileStream(FileInfo.FullName, IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read)
-                        Dim arRecord(FileStr.Length - 1) As Byte
-                        FileStr.Read(arRecord, 0, FileStr.Length)
-                        ' The limit is 3 * 1024 * 1024 = 3,145,728 bytes, and a file of exactly
-                        ' that size passes. The check runs before Delete, so an oversized file
-                        ' leaves the existing attachment untouched.
-                        If FileStr.Length > 3 * 1024 * 1024 Then Throw New Exception("El archivo no puede ser mayor a 3 MB")
+                        Using FileStr As New IO.FileStream(FileInfo.FullName, IO.FileMode.OpenOrCreate, System.IO.FileAccess.Read)
+                            Dim arRecord(FileStr.Length - 1) As Byte
+                            FileStr.Read(arRecord, 0, FileStr.Length)
+                            ' The limit is 3 * 1024 * 1024 = 3,145,728 bytes, and a file of exactly
+                            ' that size passes. The check runs before Delete, so an oversized file
+                            ' leaves the existing attachment untouched.
+                            If FileStr.Length > 3 * 1024 * 1024 Then Throw New Exception("El archivo no puede ser mayor a 3 MB")
 
-                        FileAttachInfo.FileName = FileInfo.Name
-                        FileAttachInfo.FileData = arRecord
-                        ' The extension includes the dot, for example ".pdf".
-                        FileAttachInfo.ContentType = FileInfo.Extension
-                        FileAttachInfo.AttachDate = Now
-                        FileStr.Close()
+                            FileAttachInfo.FileName = FileInfo.Name
+                            FileAttachInfo.FileData = arRecord
+                            ' The extension includes the dot, for example ".pdf".
+                            FileAttachInfo.ContentType = FileInfo.Extension
+                            FileAttachInfo.AttachDate = Now
+                        End Using
 
                         Dim resSave As Integer = 0
                         ' Only the first match is deleted before saving, so attaching again
@@ -445,10 +446,10 @@ Public Class CLS_DigitalDocumentsDAL
                 currentStatus = "CREATE FUNCTION"
             End If
             ' When the function already exists, the script's "CREATE FUNCTION" is rewritten to
-            ' "ALTER FUNCTION", so running this again updates the function instead of failing. Any
-            ' error is swallowed by the empty Catch.
+            ' "ALTER FUNCTION", so running this again updates the function instead of failing.
             PROCNASA.DataAccess.SqlHelper.ExecuteNonQuery(My.Resources.Resources.fGetNumericValueString.Replace("CREATE FUNCTION", currentStatus), PROCNASA.GLOBAL.CONFIG.SystemConnectionString)
         Catch ex As Exception
+            Throw New Exception(String.Format("CLS_DigitalDocumentsDAL.CreatefGetNumericValueString: {0}", ex.Message))
         End Try
     End Function
 

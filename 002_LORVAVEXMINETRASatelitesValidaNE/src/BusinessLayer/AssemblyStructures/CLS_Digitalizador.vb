@@ -571,8 +571,7 @@ Namespace BusinessLayer.AssemblyStructures
 
 #Region "Book Notas/Observaciones "
         ''' <summary>
-        ''' Builds the notes book. Unlike the other four books, this one sets no IsForModule or
-        ''' ModuleName here.
+        ''' Builds the notes book, tied to the module like the other four books.
         ''' </summary>
         Public Function GetNotasObservacionesBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
             Try
@@ -591,6 +590,8 @@ Namespace BusinessLayer.AssemblyStructures
                     DigitalNotasBook.Name = "DIGITAL_Notes"
                     DigitalNotasBook.Description = "Notas de Documentos"
                     DigitalNotasBook.Status = CLS_BookInfo.eStatus.Activo
+                    DigitalNotasBook.IsForModule = True
+                    DigitalNotasBook.ModuleName = My.Resources.AssemblyName
 
                     'DECLARA EL TEMPLATE (CAMPOS) DEL BOOK 
                     Dim DigitalNotasTemplateFields As New CLS_Template_Field_Collection

@@ -143,10 +143,11 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
               UtilApp.WriteTxtFile("Se obtuvo el LOG:")
               For Each srow As DataTable In dsresp.Tables
                 UtilApp.WriteTxtFile("Tabla:" & srow.TableName)
+                ' An empty LOG table gives no MENSAJE; the export values still come back.
+                If srow.Rows.Count = 0 Then Continue For
                 For i As Integer = 0 To srow.Columns.Count - 1
                   ' Only the first column of the first row of each table is read, and the Exit For
-                  ' stops after that one column. An empty LOG table makes Rows(0) throw, and the
-                  ' result then carries ERROR instead of MENSAJE.
+                  ' stops after that one column.
                   res.Add("MENSAJE", srow.Rows(0)(srow.Columns(i)).ToString())
                   UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", srow.Columns(i).ToString(), srow.Rows(0)(srow.Columns(i)).ToString()))
                   Exit For
@@ -216,6 +217,7 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
               UtilApp.WriteTxtFile("Se obtuvo el LOG:")
               For Each row As DataTable In LogSAP.Tables
                 UtilApp.WriteTxtFile("Tabla:" & row.TableName)
+                If row.Rows.Count = 0 Then Continue For
                 For i As Integer = 0 To row.Columns.Count - 1
                   returno = row.Rows(0)(row.Columns(i)).ToString
                   UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", row.Columns(i).ToString(), row.Rows(0)(row.Columns(i)).ToString()))
@@ -275,6 +277,7 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
           RfcDestinationManager.UnregisterDestinationConfiguration(destinationConfig)
         End Try
       Catch ex As Exception
+        Throw New Exception(ex.Message)
       End Try
     End Function
 
@@ -318,6 +321,9 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
             result.Add(parameter, rfcFunction.GetObject(parameter))
           Next
         End If
+      Catch ex As RfcAbapException
+        ' Kept as it is, so the callers' ABAP handlers log its details.
+        Throw
       Catch ex As Exception
         Throw New Exception("Remote function error: " & ex.Message)
       End Try
