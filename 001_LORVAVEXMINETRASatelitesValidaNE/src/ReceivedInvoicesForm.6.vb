@@ -435,7 +435,7 @@ Partial Public Class ReceivedInvoicesForm
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(String.Format("EviaAcuseAProveedores: {0}", ex.Message))
         End Try
     End Sub
 

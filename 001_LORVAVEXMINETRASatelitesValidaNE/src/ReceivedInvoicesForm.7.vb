@@ -346,6 +346,7 @@ Partial Public Class ReceivedInvoicesForm
             If Proyect Is Nothing Then
                 Proyect = License.GetProject(GralConfigInfo.IdGuardataProject)
             End If
+            If Proyect Is Nothing Then Throw New Exception("No encontré la configuracion del proyecto de guardata.")
             ' Errors up to here, in the license or project lookup, go to the caller. Only the
             ' archive steps below are caught and shown.
             Dim ConnectionString As String = SqlHelper.BuildSQLConnectionString(Proyect.EbookServer, Proyect.EbookUser, Proyect.EbookPassword, Proyect.EbookDatabase)

@@ -218,7 +218,8 @@ Partial Public Class ReceivedInvoicesForm
                 End If
             End If
         Catch ex As Exception
-
+            ' The search shows the error instead of the unfiltered invoices.
+            Throw New Exception(String.Format("LoadUserPermissionsBuzon: {0}", ex.Message))
         End Try
     End Sub
 
@@ -248,7 +249,7 @@ Partial Public Class ReceivedInvoicesForm
                 DirectCast(TempGridCheckMarksSelection.GetSelectedRow(0), DataRowView)("Referencia") = NumDocumento
             End If
         Catch ex As Exception
-
+            MessageBox.Show(String.Format("BarButtonItemCapturarNumDocumento_ItemClick: {0}", ex.Message))
         End Try
     End Sub
 

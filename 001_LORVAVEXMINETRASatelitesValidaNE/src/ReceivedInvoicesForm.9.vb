@@ -225,7 +225,7 @@ Partial Public Class ReceivedInvoicesForm
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 UtilApp.WriteTxtFile("msg2: " & ex.Message)
-                INTEFASEVNERPBitacora_ROW = LoadBitacoraInterfase("Intento de envio a interrfase", CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("Referencia")), CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("UUID")), MesAnio, "", Nothing, ex.Message)
+                INTEFASEVNERPBitacora_ROW = LoadBitacoraInterfase("Intento de envio a interrfase", TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("Referencia").ToString, TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("UUID").ToString, MesAnio, "", Nothing, ex.Message)
                 INTEFASEVNERPBitacoraBAL.Save(INTEFASEVNERPBitacora_ROW)
             Finally
                 ' Runs on success and on failure, so each click registers the destination again
@@ -235,6 +235,7 @@ Partial Public Class ReceivedInvoicesForm
             End Try
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub

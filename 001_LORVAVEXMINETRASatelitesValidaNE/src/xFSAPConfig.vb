@@ -66,6 +66,7 @@ Public Class xFSAPConfig
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Public Sub SetSAPConfigProperties()
