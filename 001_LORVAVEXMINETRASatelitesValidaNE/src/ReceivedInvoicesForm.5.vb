@@ -212,9 +212,9 @@ Partial Public Class ReceivedInvoicesForm
                     End If
 
                     Dim Digis() = {LORVAVEX.EVRERA.GLOBAL.gUsuario.Login, LORVAVEX.EVRERA.GLOBAL.gUsuario.Password, "VISOR", EmisorRFC, tipo, FolioNumber, CVE_BLOQ, NUM_DOC}
-                    ' Only items 2 to 7 of the array go into the argument string, so login and
-                    ' password are not passed. Arguments are separated by spaces, for example
-                    ' "VISOR RFC FactRecibidas 123 CVE 45".
+                    ' Only items 2 to 7 of the array go into this argument string, for example
+                    ' "VISOR RFC FactRecibidas 123 CVE 45"; startExe puts login and password
+                    ' before it, as the scanner program signs in with them.
                     startExe("InterfazDigitalizador", String.Format("{2} {3} {4} {5} {6} {7}", Digis))
                 End If
 
