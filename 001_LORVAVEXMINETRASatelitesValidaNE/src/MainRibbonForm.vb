@@ -25,15 +25,7 @@ Partial Public Class MainRibbonForm
 #Region "Variables Privadas"
     '-- Variable que indica si se habilitan los eventos    
     Private bEnableEvents As Boolean = True
-    ''' <summary>
-    ''' The field starts as Nothing until it is assigned. Calling a String member on it before then
-    ''' throws NullReferenceException.
-    ''' </summary>
     Private Operation As String
-    ''' <summary>
-    ''' Like Operation, this stays Nothing until assigned, so member calls on it must wait until a
-    ''' value has been set.
-    ''' </summary>
     Private Series As String
 #End Region
 

@@ -72,39 +72,39 @@ Partial Public Class ReceivedInvoicesForm
                 ' at least one row after this. Row 0 is the first assigned user when any
                 ' exist, otherwise the current user.
                 DtUserControl = Altertable(DtUserControl)
-                Dim Wore As New List(Of DataRow)
-                Dim WoreC As New List(Of DataRow)
-                Dim WoreMail As New List(Of DataRow)
+                Dim MatchedRows As New List(Of DataRow)
+                Dim CustomerRows As New List(Of DataRow)
+                Dim UnsignedMailRows As New List(Of DataRow)
                 '#Especifico.
                 If DtUserControl IsNot Nothing AndAlso DtUserControl.Rows.Count > 0 Then
                     ' Only the first row's first column is compared with User_Id, so further
                     ' assigned users do not widen the filter.
-                    Wore = (From T In Dt Where T.Field(Of Integer)("User_Id") = CInt(DtUserControl(0).Item(0))).ToList
+                    MatchedRows = (From T In Dt Where T.Field(Of Integer)("User_Id") = CInt(DtUserControl(0).Item(0))).ToList
                 End If
                 If DtCustomerControl IsNot Nothing AndAlso DtCustomerControl.Rows.Count > 0 Then
                     ' Only the first customer assigned to this control is used to match
                     ' cliente_id.
-                    WoreC = (From T In Dt Where T.Field(Of String)("cliente_id") = CInt(DtCustomerControl(0).Item(0))).ToList
+                    CustomerRows = (From T In Dt Where T.Field(Of String)("cliente_id") = CInt(DtCustomerControl(0).Item(0))).ToList
                 End If
                 '#General para mismo cliente.
-                If WoreC IsNot Nothing AndAlso WoreC.Count > 0 Then
-                    Wore.AddRange(WoreC)
+                If CustomerRows IsNot Nothing AndAlso CustomerRows.Count > 0 Then
+                    MatchedRows.AddRange(CustomerRows)
                 End If
                 '#Por Firmado por correo.
                 If AccesoControlInfo.UnasSignedMail Then
                     ' With UnasSignedMail set, rows whose Email is null, empty or whitespace
                     ' are added whatever their user or customer.
-                    WoreMail = (From T In Dt Where String.IsNullOrWhiteSpace(T.Field(Of String)("Email"))).ToList
-                    If WoreMail IsNot Nothing AndAlso WoreMail.Count > 0 Then
-                        Wore.AddRange(WoreMail)
+                    UnsignedMailRows = (From T In Dt Where String.IsNullOrWhiteSpace(T.Field(Of String)("Email"))).ToList
+                    If UnsignedMailRows IsNot Nothing AndAlso UnsignedMailRows.Count > 0 Then
+                        MatchedRows.AddRange(UnsignedMailRows)
                     End If
                 End If
                 '#Obteniendo Datos.
-                If Wore IsNot Nothing AndAlso Wore.Count > 0 Then
-                    ' Wore can hold the same row more than once, matched by user, by customer
+                If MatchedRows IsNot Nothing AndAlso MatchedRows.Count > 0 Then
+                    ' MatchedRows can hold the same row more than once, matched by user, by customer
                     ' and by blank email. ToTable(True) keeps one copy of each fully identical
                     ' row.
-                    DtResult = Wore.CopyToDataTable.DefaultView.ToTable(True)
+                    DtResult = MatchedRows.CopyToDataTable.DefaultView.ToTable(True)
                 End If
             End If
             Return DtResult
@@ -117,9 +117,9 @@ Partial Public Class ReceivedInvoicesForm
         Try
             If DtUser Is Nothing Then
                 DtUser = New DataTable
-                DtUser.Columns.Add(String.Format("{0}", "IdUsuario"), GetType(Integer))
-                DtUser.Columns.Add(String.Format("{0}", "Email"), GetType(String))
-                DtUser.Columns.Add(String.Format("{0}", "IdAccessControl"), GetType(Integer))
+                DtUser.Columns.Add("IdUsuario", GetType(Integer))
+                DtUser.Columns.Add("Email", GetType(String))
+                DtUser.Columns.Add("IdAccessControl", GetType(Integer))
                 DtUser.AcceptChanges()
             End If
             ' This check runs before the row is added, so a user without email gets no row.
@@ -168,7 +168,7 @@ Partial Public Class ReceivedInvoicesForm
                 If Proyect IsNot Nothing AndAlso Proyect.Id > 0 Then
                     If MessageBox.Show(String.Format("¿Desea enviar al proyecto de guardata la(s) [{0}] factura(s) seleccionada(s)?", TempGridCheckMarksSelection.SelectedCount), "Seleccione una opción", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
-                        Dim IdProject As Integer = 0
+                        Dim ProcessedDocuments As Integer = 0
                         If Not SplashScreenManager1.IsSplashFormVisible Then
                             SplashScreenManager1.ShowWaitForm()
                         End If
@@ -196,7 +196,7 @@ Partial Public Class ReceivedInvoicesForm
                             If String.IsNullOrEmpty(TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView).Item("UUID").ToString.Trim) = False Then
                                 SplashScreenManager1.SetWaitFormCaption(String.Format("Importando xml {0} de {1}", i + 1, TempGridCheckMarksSelection.SelectedCount))
                                 SplashScreenManager1.SetWaitFormDescription("Buscando el comprobante")
-                                Dim Respuesta As Hashtable = _CLS_Interface2Guardata.StartImportation(TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView).Item("UUID"), ConnectionString, SplashScreenManager1, "Proveedores", IdProject)
+                                Dim Respuesta As Hashtable = _CLS_Interface2Guardata.StartImportation(TryCast(TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView).Item("UUID"), ConnectionString, SplashScreenManager1, "Proveedores", ProcessedDocuments)
                                 ' A non-empty table holds one error text per folio. An empty
                                 ' table or Nothing means the document was imported, and the
                                 ' row is flagged IsInGuardata = 1.
@@ -218,7 +218,7 @@ Partial Public Class ReceivedInvoicesForm
                         If Not String.IsNullOrEmpty(ErrorMessage.ToString) Then
                             MessageBox.Show(ErrorMessage.ToString, "Información", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         Else
-                            MessageBox.Show(String.Format("{0} documentos enviados correctamente.", IdProject), "Información", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                            MessageBox.Show(String.Format("{0} documentos enviados correctamente.", ProcessedDocuments), "Información", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         End If
                     End If
                 Else
@@ -353,7 +353,7 @@ Partial Public Class ReceivedInvoicesForm
 
             Dim Importer As New Business.CLS_IoXMLBAL.CLS_Interface2GuardataCore()
             Dim _CLS_Interface2Guardata As New CLS_Interface2Guardata
-            Dim ProccessedDocuments As Integer = 0
+            Dim ProcessedDocuments As Integer = 0
 
             Try
                 ' Si existe en gMaestra ya no enviar a Guardata
@@ -377,10 +377,10 @@ Partial Public Class ReceivedInvoicesForm
                         CanceladoEnGuardata = False
                     End If
                 ElseIf ComprobanteInfo.IsCancelled Then
-                    _CLS_Interface2Guardata.StartCancelacion(ComprobanteInfo.UUID, ConnectionString, SplashScreenManager1, "Proveedores", ProccessedDocuments)
+                    _CLS_Interface2Guardata.StartCancelacion(ComprobanteInfo.UUID, ConnectionString, SplashScreenManager1, "Proveedores", ProcessedDocuments)
                     CanceladoEnGuardata = True
                 Else 'NO EXISTE DEBE ENVIARSE A GUARDATA.
-                    _CLS_Interface2Guardata.StartImportation(ComprobanteInfo.UUID, ConnectionString, SplashScreenManager1, "Proveedores", ProccessedDocuments)
+                    _CLS_Interface2Guardata.StartImportation(ComprobanteInfo.UUID, ConnectionString, SplashScreenManager1, "Proveedores", ProcessedDocuments)
                     CanceladoEnGuardata = False
                 End If
                 ' Reached only when no step above threw.

@@ -112,13 +112,11 @@ Partial Public Class ReceivedInvoicesForm
                                         Catch ex As Exception
 
                                         End Try
-                                        Dim SmtpInfo = (ConfigInfo)
                                         If FileToDelete.Count > 0 Then
-                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, FileToDelete, SmtpInfo.SmtpSSL)
+                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(ConfigInfo.SmtpServer, ConfigInfo.SmtpPort, ConfigInfo.SmtpLogin, ConfigInfo.SmtpPass, ConfigInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, FileToDelete, ConfigInfo.SmtpSSL)
                                         Else
-                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpInfo.SmtpServer, SmtpInfo.SmtpPort, SmtpInfo.SmtpLogin, SmtpInfo.SmtpPass, SmtpInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, Nothing, SmtpInfo.SmtpSSL)
+                                            PROCNASA.BusinessLayer.CLS_Email.SendEmailMessage(ConfigInfo.SmtpServer, ConfigInfo.SmtpPort, ConfigInfo.SmtpLogin, ConfigInfo.SmtpPass, ConfigInfo.SmtpLogin, $"{CompanyInfo.NombreComercial} - Recepcion de Facturas.", SupplierEmailList, EmailTemplateInfo.Subject, EmailTemplateInfo.Body, False, True, Nothing, ConfigInfo.SmtpSSL)
                                         End If
-                                        SmtpInfo = Nothing
 
                                         'Borrar archivos 
                                         Try
@@ -140,13 +138,12 @@ Partial Public Class ReceivedInvoicesForm
                 End Try
             Next
             If String.IsNullOrEmpty(UUID) = False Then
-                Dim cSuccess As Integer = TotalSuccess
                 Dim msgError As String = ""
                 If TotalError > 0 Then
                     msgError = $"{vbLf}{TotalError} correos no fueron enviados."
                 End If
-                If cSuccess > 0 Then
-                    MessageBox.Show($"{cSuccess} correos fueron enviados satisfactoriamente.{msgError}", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If TotalSuccess > 0 Then
+                    MessageBox.Show($"{TotalSuccess} correos fueron enviados satisfactoriamente.{msgError}", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show("No se pudo enviar ningun correo.")
                 End If
@@ -156,7 +153,7 @@ Partial Public Class ReceivedInvoicesForm
         End Try
     End Sub
 
-    Private Sub xFEC630014_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ReceivedInvoicesForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ComprobanteBAL = New Comprobante_BAL()
         m_ComprobanteBAL = New Facturak.BusinessLayer.CLS_ComprobanteBAL() With {.ConnectionString = PROCNASA.GLOBAL.CONFIG.SystemConnectionString}
         AccessControlBAL = New CLS_AccessControl_BAL()

@@ -17,7 +17,7 @@ Partial Public Class ReceivedInvoicesForm
 #End Region
 
 #Region " Form Events "
-    Private Sub xFEC630014_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub ReceivedInvoicesForm_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
         ' Activated fires every time the form regains focus. bStart limits this setup to the
         ' first activation, so the payment-status buttons are not added twice.
         If bStart Then
@@ -93,7 +93,7 @@ Partial Public Class ReceivedInvoicesForm
         End If
     End Sub
     '' Se salva el Perfil (Tamaños, colores, ordenamientos, etc...) del GridControl.
-    Private Sub xFEC630014_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub ReceivedInvoicesForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' The grid layout is saved only when AccesoControlInfo has been set.
         If AccesoControlInfo IsNot Nothing Then
             '' Salvamos el Formato del GridControl.
@@ -178,7 +178,7 @@ Partial Public Class ReceivedInvoicesForm
                 End If
             End If
         Catch Ex As Exception
-            MessageBox.Show(String.Format("{0}", Ex.Message))
+            MessageBox.Show(Ex.Message)
             TempGridCheckMarksSelection.ClearSelection()
         End Try
     End Sub
@@ -216,7 +216,7 @@ Partial Public Class ReceivedInvoicesForm
                 End If
             End If
         Catch Ex As Exception
-            MessageBox.Show(String.Format("{0}", Ex.Message))
+            MessageBox.Show(Ex.Message)
             TempGridCheckMarksSelection.ClearSelection()
         End Try
     End Sub
@@ -225,7 +225,7 @@ Partial Public Class ReceivedInvoicesForm
         Dim iIdDoc As Integer
         Dim iBookId As Integer
         Dim sFolioSeries As String
-        Dim bIsCoumentCancel As Boolean = False
+        Dim bIsDocumentCancel As Boolean = False
         '  Mostramos cuadro de dialogo para confirmación.
         Try
             Me.Cursor = Windows.Forms.Cursors.Default
@@ -284,30 +284,30 @@ Partial Public Class ReceivedInvoicesForm
                             ' Realiza cancelación del comprobante
                             If comprobanteBAL.CancelaComprobante(Comprobante, MotivoCancelacion, UUID, False) > 0 Then
                                 CType(TempGridCheckMarksSelection.GetSelectedRow(0), DataRowView).Item("IsCancelled") = 1
-                                bIsCoumentCancel = True
+                                bIsDocumentCancel = True
                             End If
                         End If
-                        If bIsCoumentCancel Then
+                        If bIsDocumentCancel Then
                             MessageBox.Show("Comprobante Cancelado correctamente", "Presione el boton para continuar", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
                     End If
 
 
                     Dim oBlGeneral = New CLS_GeneralConfigBAL
-                    Dim objGeneralcongiguration = oBlGeneral.LoadGeneralConfiguracion()
+                    Dim objGeneralConfiguration = oBlGeneral.LoadGeneralConfiguracion()
 
 
                     ' This step is gated by comprobanteBAL.CanceloDocumento, not by
-                    ' bIsCoumentCancel. It runs after the confirmation block whatever the user
+                    ' bIsDocumentCancel. It runs after the confirmation block whatever the user
                     ' answered, including No and the already-cancelled case. Only the state
                     ' kept inside comprobanteBAL decides whether anything is sent.
-                    If comprobanteBAL.CanceloDocumento AndAlso objGeneralcongiguration IsNot Nothing Then
+                    If comprobanteBAL.CanceloDocumento AndAlso objGeneralConfiguration IsNot Nothing Then
                         ' Sending to the repository needs both a project id greater than zero
                         ' and automatic sending switched on in the general configuration.
-                        If objGeneralcongiguration.IdGuardataProject > 0 Then
+                        If objGeneralConfiguration.IdGuardataProject > 0 Then
 
 
-                            If objGeneralcongiguration.IsAutomaticSending2Guardata Then
+                            If objGeneralConfiguration.IsAutomaticSending2Guardata Then
 
                                 ''Obtenemos el Objeto Proyecto de 
                                 Dim ProyectoBD As New CLS_LicenseServiceProxy()
@@ -315,15 +315,15 @@ Partial Public Class ReceivedInvoicesForm
                                 ' license service is asked only when that returns Nothing.
                                 ProyectoBD.LicenseServiceActive()
                                 Dim ProjectBal As New CLS_Project
-                                Dim objProject = ProjectBal.GetProjectFromSys(objGeneralcongiguration.IdGuardataProject)
+                                Dim objProject = ProjectBal.GetProjectFromSys(objGeneralConfiguration.IdGuardataProject)
                                 If objProject Is Nothing Then
-                                    objProject = ProyectoBD.GetProject(objGeneralcongiguration.IdGuardataProject)
+                                    objProject = ProyectoBD.GetProject(objGeneralConfiguration.IdGuardataProject)
                                 End If
                                 ' The repository connection string is built from the Ebook
                                 ' server, user, password and database of the project found
                                 ' above.
                                 Dim strConnectionString = LORVAVEX.PROCNASA.DataAccess.SqlHelper.BuildSQLConnectionString(objProject.EbookServer, objProject.EbookUser, objProject.EbookPassword, objProject.EbookDatabase)
-                                Dim fncInterface2Guardatacurre As New Facturak.Business.CLS_IoXMLBAL.CLS_Interface2GuardataCore
+                                Dim fncInterface2GuardataCore As New Facturak.Business.CLS_IoXMLBAL.CLS_Interface2GuardataCore
                                 Dim oII2 As New Facturak.eFacturasWinForms.CLS_Interface2Guardata
 
                                 Dim itot As Integer = 0
@@ -397,7 +397,7 @@ Partial Public Class ReceivedInvoicesForm
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message & "")
+            MessageBox.Show(ex.Message)
 
         Finally
             ' Finally also runs on every Exit Sub above, including no selection, multiple

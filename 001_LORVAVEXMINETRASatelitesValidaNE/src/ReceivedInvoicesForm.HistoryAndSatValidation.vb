@@ -159,7 +159,7 @@ Partial Public Class ReceivedInvoicesForm
 
                                 Dim total As Decimal = CDec(nTable.Rows(0).Item("total").ToString)
 
-                                Dim var = oCom.EstatusAnteSAT(oComp.EmisorRFC, oComp.ReceptorRfc, total, oComp.UUID)
+                                Dim RespuestaSAT = oCom.EstatusAnteSAT(oComp.EmisorRFC, oComp.ReceptorRfc, total, oComp.UUID)
 
 
                                 ' For "PPD" invoices, the linked payment receipts in
@@ -172,14 +172,14 @@ Partial Public Class ReceivedInvoicesForm
                                 End If
                                 ' Only "VIGENTE" and "CANCELADO" count as an answer. Any other
                                 ' reply leaves the record untouched and is counted in contNO.
-                                If var = "VIGENTE" Or var = "CANCELADO" Then
+                                If RespuestaSAT = "VIGENTE" Or RespuestaSAT = "CANCELADO" Then
                                     ValidaSAT = True
 
-                                    If var = "VIGENTE" Then
+                                    If RespuestaSAT = "VIGENTE" Then
                                         estadoSAT = True
                                     End If
 
-                                    If var = "CANCELADO" Then
+                                    If RespuestaSAT = "CANCELADO" Then
                                         estadoSAT = False
                                     End If
 
@@ -346,7 +346,7 @@ Partial Public Class ReceivedInvoicesForm
         For Each dtPRow As DataRow In dtPag
 
 
-            Dim sentotaSAT As Boolean = True
+            Dim estadoSAT As Boolean = True
 
             Dim EstatusSAT As Boolean = False
 
@@ -374,17 +374,17 @@ Partial Public Class ReceivedInvoicesForm
                 EstatusSAT = True
 
                 If est = "VIGENTE" Then
-                    sentotaSAT = True
+                    estadoSAT = True
                 End If
 
                 If est = "CANCELADO" Then
-                    sentotaSAT = False
+                    estadoSAT = False
                 End If
 
             End If
 
             If EstatusSAT = True Then
-                If sentotaSAT = False Then
+                If estadoSAT = False Then
 
                     If Not oCompInfo.isCancelledSAT Then
                         oCompInfo.CancelledOnSAT = Date.Now()
@@ -465,7 +465,7 @@ Partial Public Class ReceivedInvoicesForm
                         dRowSel = CInt(TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("num_doc"))
                         BookID = CInt(TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("BookId"))
                         Dim Serie As String = TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("FolioSeries").ToString()
-                        Dim RECEiVER As String = CStr(IIf(IsDBNull(TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("Email")), "", TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("Email")))
+                        Dim Receiver As String = CStr(IIf(IsDBNull(TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("Email")), "", TryCast(TempGridCheckMarksSelection.GetSelectedRow(I), DataRowView)("Email")))
                         Comprobante = New CLS_ComprobanteInfo
                         Comprobante.Id = dRowSel
                         Comprobante.ComprobanteBookId = BookID

@@ -65,31 +65,31 @@ Partial Public Class ReceivedInvoicesForm
             If DT Is Nothing Then Exit Sub
 
 
-            Dim Pendientes09 = New List(Of DataRow)
+            Dim PaymentRows = New List(Of DataRow)
 
-            Dim contrib As String = String.Empty
+            Dim UUIDList As String = String.Empty
             If DT.Rows.Count > 0 Then
                 ' PAG rows are only collected here and removed after the loop, because removing
                 ' rows from DT.Rows while enumerating it throws InvalidOperationException.
                 For Each r As DataRow In DT.Rows
                     If r.Item("FolioSeries").ToString = "PAG" Then
-                        Pendientes09.Add(r)
-                    ElseIf contrib = String.Empty Then
+                        PaymentRows.Add(r)
+                    ElseIf UUIDList = String.Empty Then
                         ' Builds a quoted, comma-separated UUID list for the payments query; for
                         ' example, UUIDs A and B give 'A','B'. PAG rows are left out. When the
                         ' table is empty or every row is PAG, the list stays empty and is still
                         ' passed on.
-                        contrib = String.Format("'{0}'", r.Item("UUID").ToString)
+                        UUIDList = String.Format("'{0}'", r.Item("UUID").ToString)
                     Else
-                        contrib &= String.Format(",'{0}'", r.Item("UUID").ToString)
+                        UUIDList &= String.Format(",'{0}'", r.Item("UUID").ToString)
                     End If
                 Next
             End If
 
-            _paymentsTable = (New Facturak.BusinessLayer.Complementos.CLS_RecepcionPagosBAL).GetComprobantesByUUIDs(contrib, Facturak.CLS_ComprobanteInfo.eCFDDirection.CfdRecibidos)
+            _paymentsTable = (New Facturak.BusinessLayer.Complementos.CLS_RecepcionPagosBAL).GetComprobantesByUUIDs(UUIDList, Facturak.CLS_ComprobanteInfo.eCFDDirection.CfdRecibidos)
 
             'Eliminar los Pagos de la tabla que carga las facturas del año y mes seleccionado
-            For Each r As DataRow In Pendientes09
+            For Each r As DataRow In PaymentRows
                 DT.Rows.Remove(r)
             Next
 
@@ -113,27 +113,27 @@ Partial Public Class ReceivedInvoicesForm
             ' are picked.
             Dim fil As String = $"Version = '3.3' and MetodoDePago = 'PUE' and (year(InvoiceDate)={year} and month(InvoiceDate)={month})"
 
-            Dim DTPPD = FacturakComprobanteBAL.GetDBTable("eFact_SRecibidas09", "UUID", fil)
+            Dim DTPUE = FacturakComprobanteBAL.GetDBTable("eFact_SRecibidas09", "UUID", fil)
 
             ' Each PUE invoice of the month that has no payment row yet gets one built from the
             ' invoice itself, with its date and total used as the payment and marked not
             ' cancelled. A UUID already in the payments table is skipped, so a UUID that repeats
             ' here is added only once.
-            For Each r As DataRow In DTPPD.Rows
-                Dim ribaAct = _paymentsTable.Select($"UUID = '{r("UUID")}'")
+            For Each r As DataRow In DTPUE.Rows
+                Dim PaymentMatches = _paymentsTable.Select($"UUID = '{r("UUID")}'")
 
                 'Si no existe en la tabla de pagos, se agrega
-                If ribaAct IsNot Nothing AndAlso ribaAct.Count > 0 Then Continue For
+                If PaymentMatches IsNot Nothing AndAlso PaymentMatches.Count > 0 Then Continue For
 
                 ' DT no longer holds PAG rows here, so only invoices shown in the grid get a
                 ' payment row. A PUE UUID with no matching invoice row is skipped.
-                Dim ribaNew = DT.Select($"UUID = '{r("UUID")}'")
+                Dim InvoiceMatches = DT.Select($"UUID = '{r("UUID")}'")
                 'Si existe se agrega a la tabla de pagos
-                If ribaNew IsNot Nothing AndAlso ribaNew.Count > 0 Then
+                If InvoiceMatches IsNot Nothing AndAlso InvoiceMatches.Count > 0 Then
                     Dim dr As DataRow = _paymentsTable.NewRow()
-                    dr("UUID") = ribaNew(0)("UUID")
-                    dr("PFecha") = ribaNew(0)("InvoiceDate")
-                    dr("PImporte") = ribaNew(0)("Total")
+                    dr("UUID") = InvoiceMatches(0)("UUID")
+                    dr("PFecha") = InvoiceMatches(0)("InvoiceDate")
+                    dr("PImporte") = InvoiceMatches(0)("Total")
                     dr("IsCancelled") = False
 
                     _paymentsTable.Rows.Add(dr)
@@ -175,7 +175,7 @@ Partial Public Class ReceivedInvoicesForm
             End If
 
         Catch ex As Exception
-            MessageBox.Show(String.Format("{0}", ex.Message))
+            MessageBox.Show(ex.Message)
         Finally
             ' This also runs after the early Exit Sub paths and after an error, because Exit Sub
             ' inside Try still goes through Finally.

@@ -54,9 +54,8 @@ Partial Public Class ReceivedInvoicesForm
 
             ' Destination settings always come from the SAP configuration record with key 1.
             Dim objSAPConfiguration As CLS_SAPConfiguration_Info = (New CLS_SAPConfiguration_BAL).GetEntityObject(1)
-            Dim SAP_SERVERNAME As String = objSAPConfiguration.SAP_SERVERNAME
             Dim SAP_METHOD As String = objSAPConfiguration.SAP_METHOD
-            Dim destinationName As String = SAP_SERVERNAME
+            Dim destinationName As String = objSAPConfiguration.SAP_SERVERNAME
 
             ''Parametros de configuracion
             Dim destinationConfig As IDestinationConfiguration = New SAPDestinationConfig(objSAPConfiguration)
@@ -119,7 +118,7 @@ Partial Public Class ReceivedInvoicesForm
                             {"MAIL", CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Email").ToString()},
                             {"REPO", "X"}
                         }
-                        Dim dtReturnsName As IList(Of String) = New List(Of String) From {
+                        Dim exportNames As IList(Of String) = New List(Of String) From {
                             "ESTATUS",
                             "FEC_PAGO",
                             "PAGO",
@@ -130,7 +129,7 @@ Partial Public Class ReceivedInvoicesForm
                         UtilApp.WriteTxtFile("Se inicia la petición al método: " & SAP_METHOD)
                         ''Invoco a SAP
                         Try
-                            destino.ExecRemoteFunction(destinationName, SAP_METHOD, param, "LOG", dtReturnsName, result, output)
+                            destino.ExecRemoteFunction(destinationName, SAP_METHOD, param, "LOG", exportNames, result, output)
                             UtilApp.WriteTxtFile("Petición exitosa al método: " & SAP_METHOD)
                             ''Obtengo el log
                             If result IsNot Nothing Then
@@ -161,8 +160,8 @@ Partial Public Class ReceivedInvoicesForm
                                         ' ends as failed.
                                         If kvp.Key = "ESTATUS" Then
                                             estatus = kvp.Value
-                                            Dim svalue As Object = CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("num_doc")
-                                            ComprobanteBAL.UpdateMensaje("eFact_ReceivedCFD", svalue, kvp.Value)
+                                            Dim numDoc As Object = CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("num_doc")
+                                            ComprobanteBAL.UpdateMensaje("eFact_ReceivedCFD", numDoc, kvp.Value)
                                             CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Mensaje") = estatus
                                         End If
                                     Next
@@ -292,7 +291,7 @@ Partial Public Class ReceivedInvoicesForm
                     }
                     ' FACTURA is requested in addition to the other handler's fields, because
                     ' it carries the ERP reference stored on success.
-                    Dim dtReturnsName As IList(Of String) = New List(Of String)() From {
+                    Dim exportNames As IList(Of String) = New List(Of String)() From {
                         "ESTATUS",
                         "FEC_PAGO",
                         "PAGO",
@@ -301,7 +300,7 @@ Partial Public Class ReceivedInvoicesForm
                         "FACTURA"
                     }
                     Dim output As IDictionary(Of String, Object) = Nothing
-                    output = connectionWelnenor.ConnectionWelnenor(param, dtReturnsName)
+                    output = connectionWelnenor.ConnectionWelnenor(param, exportNames)
                     If output IsNot Nothing Then
                         ' An ERROR key from the connector aborts this row. Through the rethrow
                         ' below, it also aborts the rest of the batch.
@@ -311,22 +310,22 @@ Partial Public Class ReceivedInvoicesForm
                         ' All three keys must be present. Otherwise the user is asked to check
                         ' the log, and nothing is saved or audited for this row.
                         If output.ContainsKey("ESTATUS") AndAlso output.ContainsKey("MENSAJE") AndAlso output.ContainsKey("FACTURA") Then
-                            Dim svalue As Object = CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("num_doc")
-                            ComprobanteBAL.UpdateMensaje("eFact_ReceivedCFD", svalue, output("ESTATUS"))
+                            Dim numDoc As Object = CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("num_doc")
+                            ComprobanteBAL.UpdateMensaje("eFact_ReceivedCFD", numDoc, output("ESTATUS"))
                             CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Respuesta") = output("MENSAJE")
                             CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Mensaje") = output("ESTATUS")
                             ' The comparison is exact and case-sensitive, so any other value,
                             ' including "ok" or "OK ", takes the Else branch.
                             If output("ESTATUS").ToString().Equals("OK") Then
                                 ''Actualizar referencia en FACTURAK
-                                m_ComprobanteBAL.UpdateReferencia("eFact_ReceivedCFD", svalue, output("FACTURA"))
+                                m_ComprobanteBAL.UpdateReferencia("eFact_ReceivedCFD", numDoc, output("FACTURA"))
                                 ' The grid's Referencia is updated before it is read below, so
                                 ' the audit entry carries the new ERP reference.
                                 CType(Me.TempGridCheckMarksSelection.GetSelectedRow(i), DataRowView)("Referencia") = output("FACTURA")
                             Else
                                 ' The response message is saved to the database only for
                                 ' non-OK statuses. On OK it is only shown in the grid.
-                                ComprobanteBAL.UpdateRespuesta("eFact_ReceivedCFD", svalue, output("MENSAJE"))
+                                ComprobanteBAL.UpdateRespuesta("eFact_ReceivedCFD", numDoc, output("MENSAJE"))
                             End If
                             ' The audit entry is written only when the response was complete.
                             ' It carries the current time and no reception date.

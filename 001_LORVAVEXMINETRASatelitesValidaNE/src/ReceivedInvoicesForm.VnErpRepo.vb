@@ -32,15 +32,15 @@ Partial Public Class ReceivedInvoicesForm
 
 			' The XMLs for all selected invoices are fetched in one query before any invoice is
 			' sent.
-			Dim xmls_Facturas As DataTable = CType(ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", docsFacturas), DataTable)
+			Dim xmls_Facturas As DataTable = ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", docsFacturas)
             Dim o_sap As New LorvavexSAP.Connection.Sap.Core.SapConfig.SAPConnectorInterface()
 
             ' Rows are read in the same selection order used to build the document list.
             For RowFact = 0 To TempGridCheckMarksSelection.SelectedCount - 1
                 Try
                     ' The filter relies on the grid's num_doc value. If no XML row matches,
-                    ' c_row(0) throws, and the rethrow below stops the whole batch.
-                    Dim c_row = xmls_Facturas.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("num_doc")}")
+                    ' cfdXML(0) throws, and the rethrow below stops the whole batch.
+                    Dim cfdXML = xmls_Facturas.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("num_doc")}")
 
                     Dim dc_sap As IDictionary(Of String, Object)
                     ' TOTAL and IVA are parsed with the current culture and rounded to 2 decimals,
@@ -52,18 +52,18 @@ Partial Public Class ReceivedInvoicesForm
                                                                     {"RFC", TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("EmisorRFC").ToString},
                                                                     {"IVA", Math.Round(Double.Parse(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("IVA").ToString()), 2)},
                                                                     {"CP", ""},
-                                                                    {"XML", c_row(0)("CFDXML")},
+                                                                    {"XML", cfdXML(0)("CFDXML")},
                                                                     {"USER_MINETRA", PROCNASA.GLOBAL.gUsuario.Login.ToString()},
                                                                     {"MAIL", TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Email").ToString()},
                                                                     {"REPO", "X"}}
 
                     ' Lists the answer fields requested from the ERP call. MENSAJE is checked
                     ' below but is not in this list.
-                    Dim responseType As IList(Of String) = New List(Of String) From {"ESTATUS", "FEC_PAGO", "PAGO", "FP", "ACP", "FACTURA"}
+                    Dim exportNames As IList(Of String) = New List(Of String) From {"ESTATUS", "FEC_PAGO", "PAGO", "FP", "ACP", "FACTURA"}
 
                     Dim response = o_sap.ConnectionWelnenor(
                         dc_sap,
-                        responseType
+                        exportNames
                     )
                     ' A Nothing response updates nothing and shows nothing, and the loop moves to
                     ' the next invoice.
@@ -94,17 +94,17 @@ Partial Public Class ReceivedInvoicesForm
                                     ComprobanteBAL.UpdateRespuesta("eFact_ReceivedCFD", CType(num_doc, Integer), CStr(response("MENSAJE")))
                                 End If
                                 UtilApp.WriteTxtFile("registro de bitacora:")
-                                Dim REFERENCIA_ = ""
-                                Dim UUID_ = ""
+                                Dim referencia = ""
+                                Dim uuid = ""
                                 Try
                                     ' This is read after the grid update, so on "OK" the log gets
                                     ' the new ERP reference. If the cast fails, for example on a
                                     ' DBNull value, the log keeps an empty string.
-                                    REFERENCIA_ = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Referencia"))
+                                    referencia = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Referencia"))
                                 Catch ex As Exception
                                 End Try
                                 Try
-                                    UUID_ = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("UUID"))
+                                    uuid = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("UUID"))
                                 Catch ex As Exception
                                 End Try
 
@@ -112,8 +112,8 @@ Partial Public Class ReceivedInvoicesForm
                                 ' status is OK or not.
                                 Bitacoraobjinfo = o_sap.LoadBitacoraInterfase(
                                     "Intento de envio a interrfase",
-                                    REFERENCIA_,
-                                    UUID_,
+                                    referencia,
+                                    uuid,
                                     "",
                                     CStr(response("ESTATUS")),
                                     Date.Now,
@@ -159,12 +159,12 @@ Partial Public Class ReceivedInvoicesForm
 				docsFacturas &= $"{TryCast(TempGridCheckMarksSelection.GetSelectedRow(row), DataRowView)("num_doc")}{If(row = TempGridCheckMarksSelection.SelectedCount - 1, "", ", ")}"
 			Next
 
-			Dim xmls_Facturas As DataTable = CType(ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", docsFacturas), DataTable)
+			Dim xmls_Facturas As DataTable = ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", docsFacturas)
             Dim o_sap As New LorvavexSAP.Connection.Sap.Core.SapConfig.SAPConnectorInterface()
 
             For RowFact = 0 To TempGridCheckMarksSelection.SelectedCount - 1
                 Try
-                    Dim c_row = xmls_Facturas.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("num_doc")}")
+                    Dim cfdXML = xmls_Facturas.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("num_doc")}")
 
                     Dim dc_sap As IDictionary(Of String, Object)
                     ' Same payload as the "X" mode, except REPO is "V".
@@ -174,16 +174,16 @@ Partial Public Class ReceivedInvoicesForm
                                                                     {"RFC", TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("EmisorRFC").ToString},
                                                                     {"IVA", Math.Round(Double.Parse(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("IVA").ToString()), 2)},
                                                                     {"CP", ""},
-                                                                    {"XML", c_row(0)("CFDXML")},
+                                                                    {"XML", cfdXML(0)("CFDXML")},
                                                                     {"USER_MINETRA", PROCNASA.GLOBAL.gUsuario.Login.ToString()},
                                                                     {"MAIL", TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Email").ToString()},
                                                                     {"REPO", "V"}}
 
-                    Dim responseType As IList(Of String) = New List(Of String) From {"ESTATUS", "FEC_PAGO", "PAGO", "FP", "ACP", "FACTURA"}
+                    Dim exportNames As IList(Of String) = New List(Of String) From {"ESTATUS", "FEC_PAGO", "PAGO", "FP", "ACP", "FACTURA"}
 
                     Dim response = o_sap.ConnectionWelnenor(
                         dc_sap,
-                        responseType
+                        exportNames
                     )
                     If response IsNot Nothing Then
                         If response.ContainsKey("ERROR") Then
@@ -201,22 +201,22 @@ Partial Public Class ReceivedInvoicesForm
                                     ComprobanteBAL.UpdateRespuesta("eFact_ReceivedCFD", CType(num_doc, Integer), CStr(response("MENSAJE")))
                                 End If
                                 UtilApp.WriteTxtFile("registro de bitacora:")
-								Dim REFERENCIA_ = ""
-								Dim UUID_ = ""
+								Dim referencia = ""
+								Dim uuid = ""
 								Try
-									REFERENCIA_ = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Referencia"))
+									referencia = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("Referencia"))
 								Catch ex As Exception
 								End Try
 								Try
-									UUID_ = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("UUID"))
+									uuid = CStr(TryCast(TempGridCheckMarksSelection.GetSelectedRow(RowFact), DataRowView)("UUID"))
 								Catch ex As Exception
 								End Try
 
 
 								Bitacoraobjinfo = o_sap.LoadBitacoraInterfase(
                                     "Intento de envio a interrfase",
-                                    REFERENCIA_,
-                                    UUID_,
+                                    referencia,
+                                    uuid,
                                     "",
                                     CStr(response("ESTATUS")),
                                     Date.Now,

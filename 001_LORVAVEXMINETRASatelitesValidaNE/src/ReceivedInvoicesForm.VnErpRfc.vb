@@ -32,11 +32,11 @@ Partial Public Class ReceivedInvoicesForm
             Dim ResultMessage As String = String.Empty
             Dim ESTATUSMSG As String = String.Empty
 
-            Dim _SQL As New LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.CLS_ComprobanteBAL
-            _SQL.ConnectionString = LORVAVEX.PROCNASA.GLOBAL.CONFIG.SystemConnectionString
+            Dim facturakComprobanteBal As New LORVAVEX.MINETRA.Satelites.Facturak.BusinessLayer.CLS_ComprobanteBAL
+            facturakComprobanteBal.ConnectionString = LORVAVEX.PROCNASA.GLOBAL.CONFIG.SystemConnectionString
 
-            Dim INTEFASEVNERPBitacora_ROW = New CLS_BitacoraInterfaseVNERP_Info()
-            Dim INTEFASEVNERPBitacoraBAL = New CLS_BitacoraInterfaseVNERP_BAL()
+            Dim objBitacoraInterfaseVNERP = New CLS_BitacoraInterfaseVNERP_Info()
+            Dim balBitacoraInterfaseVNERP = New CLS_BitacoraInterfaseVNERP_BAL()
 
             Dim SapConfigBAL = New CLS_SAPConfiguration_BAL()
             Dim SapConfig = SapConfigBAL.GetEntityObject(1)
@@ -47,7 +47,7 @@ Partial Public Class ReceivedInvoicesForm
             SapDestination.GetParameters(rfcDestinationName)
             UtilApp.WriteTxtFile($"Se obtuvieron los parámetros")
 
-            Dim dt As DataSet = Nothing
+            Dim result As DataSet = Nothing
             Dim exportValues As IDictionary(Of String, Object) = Nothing
 
             Try
@@ -74,7 +74,7 @@ Partial Public Class ReceivedInvoicesForm
                 For idx As Integer = 0 To TempGridCheckMarksSelection.SelectedCount - 1
                     strVal += $"{TryCast(TempGridCheckMarksSelection.GetSelectedRow(idx), DataRowView).Item("num_doc")}{If(idx = TempGridCheckMarksSelection.SelectedCount - 1, "", ", ")}"
                 Next
-                Dim tableArcEnvTEMP As DataTable = CType(ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", strVal), DataTable)
+                Dim dtXMLs As DataTable = ComprobanteBAL.getXMLsTable("eFact_ReceivedCFD", strVal)
                 For idx As Integer = 0 To TempGridCheckMarksSelection.SelectedCount - 1
                     Try
                         ResultMessage = String.Empty
@@ -85,7 +85,7 @@ Partial Public Class ReceivedInvoicesForm
                         ' num_doc goes into the filter unquoted, so it must be numeric. If no XML
                         ' row matches, Rows(0) throws; the catch below records that on the grid
                         ' row and saves no interface log for this invoice.
-                        Dim Rows() As DataRow = tableArcEnvTEMP.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(idx), DataRowView).Item("num_doc")}")
+                        Dim Rows() As DataRow = dtXMLs.Select($"NUM_DOC = {TryCast(TempGridCheckMarksSelection.GetSelectedRow(idx), DataRowView).Item("num_doc")}")
 
                         ' TOTAL and IVA are parsed with the current culture and rounded to two
                         ' decimals, so 1160.456 is sent as 1160.46.
@@ -113,16 +113,16 @@ Partial Public Class ReceivedInvoicesForm
 
                         UtilApp.WriteTxtFile($"Se inicia la petición al método: {methodName}")
                         Try
-                            sapConnector.ExecRemoteFunction(rfcDestinationName, methodName, [imports], "LOG", exports, dt, exportValues)
+                            sapConnector.ExecRemoteFunction(rfcDestinationName, methodName, [imports], "LOG", exports, result, exportValues)
 
                             UtilApp.WriteTxtFile($"Petición exitosa al método: {methodName}")
-                            If dt IsNot Nothing Then
+                            If result IsNot Nothing Then
                                 UtilApp.WriteTxtFile($"Se obtuvo el LOG:")
                                 ' Exit For stops after the first column, so each table gives only
                                 ' the first column of its first row (an empty table gives none).
                                 ' ErrMsg ends up holding the value from the last table, and that
                                 ' is the text reported when ESTATUS is "ER".
-                                For Each table As DataTable In dt.Tables
+                                For Each table As DataTable In result.Tables
                                     UtilApp.WriteTxtFile($"Tabla:{table.TableName}")
                                     If table.Rows.Count = 0 Then Continue For
                                     For col = 0 To table.Columns.Count - 1
@@ -184,10 +184,10 @@ Partial Public Class ReceivedInvoicesForm
                         End Try
 
                         ' The log prefers the SAP LOG text and falls back to ResultMessage.
-                        INTEFASEVNERPBitacora_ROW = LoadBitacoraInterfase("Intento de envio a interrfase", ReferenciaDoc, UUIDDoc, If(String.IsNullOrEmpty(MesAnio), "", MesAnio), If(String.IsNullOrEmpty(ESTATUSMSG), "", ESTATUSMSG), Nothing, If(String.IsNullOrEmpty(ErrMsg), ResultMessage, ErrMsg))
+                        objBitacoraInterfaseVNERP = LoadBitacoraInterfase("Intento de envio a interrfase", ReferenciaDoc, UUIDDoc, If(String.IsNullOrEmpty(MesAnio), "", MesAnio), If(String.IsNullOrEmpty(ESTATUSMSG), "", ESTATUSMSG), Nothing, If(String.IsNullOrEmpty(ErrMsg), ResultMessage, ErrMsg))
 
                         UtilApp.WriteTxtFile("guardando bitacora:")
-                        INTEFASEVNERPBitacoraBAL.Save(INTEFASEVNERPBitacora_ROW)
+                        balBitacoraInterfaseVNERP.Save(objBitacoraInterfaseVNERP)
                         UtilApp.WriteTxtFile("bitacora registrada:")
                     Catch ex As RfcAbapException
                         UtilApp.WriteTxtFile("ex.AbapMessageNumber: " & ex.AbapMessageNumber)
@@ -225,8 +225,8 @@ Partial Public Class ReceivedInvoicesForm
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 UtilApp.WriteTxtFile("msg2: " & ex.Message)
-                INTEFASEVNERPBitacora_ROW = LoadBitacoraInterfase("Intento de envio a interrfase", TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("Referencia").ToString, TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("UUID").ToString, MesAnio, "", Nothing, ex.Message)
-                INTEFASEVNERPBitacoraBAL.Save(INTEFASEVNERPBitacora_ROW)
+                objBitacoraInterfaseVNERP = LoadBitacoraInterfase("Intento de envio a interrfase", TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("Referencia").ToString, TryCast(TempGridCheckMarksSelection.GetSelectedRow(SelectedRowIdx), DataRowView).Item("UUID").ToString, MesAnio, "", Nothing, ex.Message)
+                balBitacoraInterfaseVNERP.Save(objBitacoraInterfaseVNERP)
             Finally
                 ' Runs on success and on failure, so each click registers the destination again
                 ' from the stored configuration.

@@ -58,11 +58,6 @@ Partial Class ReceivedInvoicesForm
     Friend WithEvents BarButtonItemVNERPREPOV As DevExpress.XtraBars.BarButtonItem
 
 #Region " Propiedades Privadas "
-    ''' <summary>
-    ''' Class-level Dim fields are Private. Until the form assigns them, reference fields in this
-    ''' region hold Nothing, Booleans hold False and Integers hold 0. Any member that runs before
-    ''' they are set sees those defaults.
-    ''' </summary>
     Dim TempGridCheckMarksSelection As Global.LORVAVEX.MINETRA.WinForms.Common.GridCheckMarksSelection
 
     Dim FacturakPermissions As Global.LORVAVEX.PROCNASA.Classes.CLS_PERMISOS
@@ -88,11 +83,6 @@ Partial Class ReceivedInvoicesForm
 
     Dim AccesoControlInfo As Global.LORVAVEX.MINETRA.Satelites.ValidaNET.EntityObjects.CLS_AccessControl_Info
 
-    ''' <summary>
-    ''' ErrorMessage is Nothing until a StringBuilder is created for it. Calling Append or ToString
-    ''' first throws NullReferenceException, so it must be created before any step that collects
-    ''' messages.
-    ''' </summary>
     Private ErrorMessage As System.Text.StringBuilder
 
 #End Region

@@ -140,9 +140,9 @@ Public Class UserPermissionForm
 
     Private Sub GetUserMinetra()
         Try
-            Dim dictionaryBl As BusinessLayer.CLS_User_Minetra_BAL
-            dictionaryBl = New BusinessLayer.CLS_User_Minetra_BAL With {.ConnectionString = [GLOBAL].CONFIG.CONN_STRING_PASS}
-            DtUserMinetra = dictionaryBl.GetSimpleHelpTable(UserId, UserNombre)
+            Dim UserMinetraBAL As BusinessLayer.CLS_User_Minetra_BAL
+            UserMinetraBAL = New BusinessLayer.CLS_User_Minetra_BAL With {.ConnectionString = [GLOBAL].CONFIG.CONN_STRING_PASS}
+            DtUserMinetra = UserMinetraBAL.GetSimpleHelpTable(UserId, UserNombre)
             ' With no rows, the grid keeps its previous data source and GetBossName is not called.
             If DtUserMinetra IsNot Nothing AndAlso
                     DtUserMinetra.Rows.Count > 0 Then
@@ -160,8 +160,8 @@ Public Class UserPermissionForm
 
     Private Sub GetClients()
         Try
-            Dim c As New BusinessLayer.CLS_Client_BAL
-            DtClientMinetra = c.GetAllClient()
+            Dim ClientBAL As New BusinessLayer.CLS_Client_BAL
+            DtClientMinetra = ClientBAL.GetAllClient()
             GridControlProveedor.DataSource = DtClientMinetra
         Catch ex As Exception
             Throw New Exception(String.Format("GetClients: {0}", ex.Message))
@@ -209,38 +209,38 @@ Public Class UserPermissionForm
             AccessControlInfo.NameUser = TextEditUser.Text
             AccessControlInfo.UnasSignedMail = CBool(CheckEditUnasSignedMail.EditValue)
 
-            Dim iddAccessControl As Integer
+            Dim idAccessControl As Integer
             ' The returned id is the key for both assignment tables.
-            iddAccessControl = AccessControlBAL.Save(AccessControlInfo)
+            idAccessControl = AccessControlBAL.Save(AccessControlInfo)
             ' Assignments are replaced wholesale. All previous user and supplier rows for this id
             ' are removed, then only the rows selected now are written back.
-            AsignarUsuarioBAL.Delete(iddAccessControl)
-            AsignarClienteBAL.Delete(iddAccessControl)
+            AsignarUsuarioBAL.Delete(idAccessControl)
+            AsignarClienteBAL.Delete(idAccessControl)
 
-            If iddAccessControl > 0 Then
+            If idAccessControl > 0 Then
                 ' GetSelectedRows returns row handles. GetDataRow maps each handle back to its
                 ' DataRow in the bound table.
                 Dim AsignarUsuarios() As Integer = GridViewAsignarCorreo.GetSelectedRows
                 For index = 0 To AsignarUsuarios.Length - 1
-                    Dim select_ As Integer = AsignarUsuarios(index)
+                    Dim rowHandle As Integer = AsignarUsuarios(index)
                     Dim AsignarUsuarioInfo As New EntityObjects.CLS_AsignarUsuario_Info
-                    AsignarUsuarioInfo.IdUsuario = CInt(GridViewAsignarCorreo.GetDataRow(select_)("id"))
+                    AsignarUsuarioInfo.IdUsuario = CInt(GridViewAsignarCorreo.GetDataRow(rowHandle)("id"))
                     ' CStr throws if NOMBREPW or EMAIL is DBNull.
-                    AsignarUsuarioInfo.Nombre = CStr(GridViewAsignarCorreo.GetDataRow(select_)("NOMBREPW"))
-                    AsignarUsuarioInfo.Email = CStr(GridViewAsignarCorreo.GetDataRow(select_)("EMAIL"))
-                    AsignarUsuarioInfo.IdAccessControl = iddAccessControl
+                    AsignarUsuarioInfo.Nombre = CStr(GridViewAsignarCorreo.GetDataRow(rowHandle)("NOMBREPW"))
+                    AsignarUsuarioInfo.Email = CStr(GridViewAsignarCorreo.GetDataRow(rowHandle)("EMAIL"))
+                    AsignarUsuarioInfo.IdAccessControl = idAccessControl
                     AsignarUsuarioBAL.Save(AsignarUsuarioInfo)
                 Next
 
                 Dim AsignarCliente() As Integer = GridViewProveedor.GetSelectedRows
                 For index = 0 To AsignarCliente.Length - 1
-                    Dim select_ As Integer = AsignarCliente(index)
+                    Dim rowHandle As Integer = AsignarCliente(index)
                     Dim AsignarClienteInfo As New EntityObjects.CLS_AsignarCliente_Info
                     ' Supplier assignments store the supplier's id, read back by the invoices' access
                     ' control, and its e-mail. Loading them back locates the first grid row with that address.
-                    AsignarClienteInfo.IdCliente = CInt(GridViewProveedor.GetDataRow(select_)("IdCliente"))
-                    AsignarClienteInfo.Email = CStr(GridViewProveedor.GetDataRow(select_)("Email"))
-                    AsignarClienteInfo.IdAccessControl = iddAccessControl
+                    AsignarClienteInfo.IdCliente = CInt(GridViewProveedor.GetDataRow(rowHandle)("IdCliente"))
+                    AsignarClienteInfo.Email = CStr(GridViewProveedor.GetDataRow(rowHandle)("Email"))
+                    AsignarClienteInfo.IdAccessControl = idAccessControl
                     AsignarClienteBAL.Save(AsignarClienteInfo)
                 Next
 
@@ -249,7 +249,7 @@ Public Class UserPermissionForm
             Else
                 SqlHelper.CHKConnections.CloseWithRollBack()
             End If
-            Return iddAccessControl
+            Return idAccessControl
 
         Catch ex As Exception
             ' Any exception rolls back the deletes and inserts made so far, then rethrows with a

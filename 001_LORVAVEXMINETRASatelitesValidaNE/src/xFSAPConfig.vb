@@ -119,8 +119,7 @@ Public Class xFSAPConfig
 
         ' The Server SAP text is used as the destination name, both for the lookup and as the key
         ' passed to GetParameters.
-        Dim rfcdes As String = ServerSAPTextEdit.Text
-        Dim met As String = MethodSAPTextEdit.Text
+        Dim destinationName As String = ServerSAPTextEdit.Text
 
         ' Built from the editors, not the saved record, so the test uses the values as typed even
         ' if they were never saved. Only the eight connection fields go in; the destination name
@@ -136,22 +135,22 @@ Public Class xFSAPConfig
                                                                              .SAP_POOLSIZE = TextEditPoolSize.Text})
         ' Runs before the Try, so an error raised while building the parameters does not reach the
         ' Catch or the Finally below.
-        nuevoDestino.GetParameters(rfcdes)
+        nuevoDestino.GetParameters(destinationName)
         TestConnectionSAP.Utils.UtilApp.WriteTxtFile("Se obtuvieron los parámetros")
         Try
             ' Registro del destino si no existe
-            If RfcDestinationManager.TryGetDestination(rfcdes) Is Nothing Then
+            If RfcDestinationManager.TryGetDestination(destinationName) Is Nothing Then
                 RfcDestinationManager.RegisterDestinationConfiguration(nuevoDestino)
-                TestConnectionSAP.Utils.UtilApp.WriteTxtFile("Se registró el destino: " & rfcdes)
+                TestConnectionSAP.Utils.UtilApp.WriteTxtFile("Se registró el destino: " & destinationName)
             End If
 
             Dim connectorInterface As New SAPConnectorInterface
-            connectorInterface.TestConnection(rfcdes)
+            connectorInterface.TestConnection(destinationName)
 
             ' Reached only when TestConnection returns without throwing. The log then shows how
             ' far the test got.
-            TestConnectionSAP.Utils.UtilApp.WriteTxtFile("Conexión exitosa a : " & rfcdes)
-            MessageBox.Show("Conexión exitosa a : " & rfcdes)
+            TestConnectionSAP.Utils.UtilApp.WriteTxtFile("Conexión exitosa a : " & destinationName)
+            MessageBox.Show("Conexión exitosa a : " & destinationName)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)

@@ -40,7 +40,6 @@ Partial Class MyApplication
                     .CONN_STRING_BOOK = .SystemConnectionString
                     .CLAVE_SISTEMA = "efac"
                 End With
-                Dim c = LORVAVEX.PROCNASA.GLOBAL.CONFIG.SystemConnectionString
             End If
 
             If LORVAVEX.PROCNASA.GLOBAL.gUsuario Is Nothing OrElse LORVAVEX.PROCNASA.GLOBAL.gUsuario.Login.Trim = "" Then
@@ -112,13 +111,13 @@ Partial Class MyApplication
                 ' Action names are matched after trimming, without regard to case.
                 Select Case (AppParams.Trim.ToUpper)
                     Case "FACTRECPYOSA"
-                        Dim ww As New LORVAVEX.MINETRA.Satelites.ValidaNET.Forms.ReceivedInvoicesForm
-                        ww.ShowDialog()
+                        Dim frm As New LORVAVEX.MINETRA.Satelites.ValidaNET.Forms.ReceivedInvoicesForm
+                        frm.ShowDialog()
                         End
 
                     Case "SAPCONFIG"
-                        Dim wT As New LORVAVEX.MINETRA.Satelites.ValidaNET.Forms.xFSAPConfig
-                        wT.ShowDialog()
+                        Dim frm As New LORVAVEX.MINETRA.Satelites.ValidaNET.Forms.xFSAPConfig
+                        frm.ShowDialog()
                         End
 
                     Case "SENDPAG2VNERP"
@@ -159,14 +158,14 @@ Partial Class MyApplication
 
         Try
             If MessageBox.Show("Con este proceso verificará la estructura de las tablas que usa ValidaNET. El proceso puede tardar un par de minutos. ¿Confirma que desea ejecutar el proceso de verificación de tablas de ValidaNET?", "Pregunta", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                Dim BussinesS As New CHK_ValidaNET_BAL
-                Using frmProgress As New LORVAVEX.MINETRA.WinForms.xFrmProgress(BussinesS.ProgressTable)
+                Dim ChkBAL As New CHK_ValidaNET_BAL
+                Using frmProgress As New LORVAVEX.MINETRA.WinForms.xFrmProgress(ChkBAL.ProgressTable)
                     frmProgress.ProgressBarControl1.Properties.Maximum = 11
                     frmProgress.Show()
                     ' This lets the progress form paint before the long check blocks the UI
                     ' thread.
                     My.Application.DoEvents()
-                    BussinesS.ExecuteAssemblyBookStructure()
+                    ChkBAL.ExecuteAssemblyBookStructure()
                     frmProgress.Close()
                 End Using
                 MessageBox.Show("Proceso de verificación terminado correctamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -180,13 +179,13 @@ Partial Class MyApplication
 
     Public Sub EnvioInterfaseVNERP_PAGO(ByVal idPAG As String)
         If MessageBox.Show("¿Desea Enviar los Complementos seleccionados?.", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            Dim BN As New Comprobante_BAL
+            Dim ComprobanteBAL As New Comprobante_BAL
             If Not String.IsNullOrEmpty(idPAG) Then
-                Dim msg = BN.EnvioInterfaseVNERP_PAGO(idPAG)
+                Dim msg = ComprobanteBAL.EnvioInterfaseVNERP_PAGO(idPAG)
                 ' The send goes ahead when there is no warning text, or when the user answers
                 ' anything but No.
                 If String.IsNullOrWhiteSpace(msg) OrElse MessageBox.Show($"Alguno de los comprobantes seleccionados {msg}  ¿Desea continuar?.", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.No Then
-                    BN.EnvioInterfaseVNERP_PAGO2(idPAG)
+                    ComprobanteBAL.EnvioInterfaseVNERP_PAGO2(idPAG)
                     MessageBox.Show("Se finalizo el proceso en envío a interfase.")
                 End If
             End If
@@ -196,12 +195,12 @@ Partial Class MyApplication
     Private Sub ExecuteCHKAUTO()
         Try
             ClientStream = New NamedPipeClientStream(Server)
-            Dim BussinesS As New CLS_ChkValidaNet
+            Dim ChkBAL As New CLS_ChkValidaNet
             ' Connect with no timeout blocks until a server named "ConnectionServer" accepts the
             ' connection on the local machine.
             ClientStream.Connect()
-            AddHandler BussinesS.ProgressPercent, AddressOf ProgressPercent
-            BussinesS.ExecuteAssemblyBookStructure()
+            AddHandler ChkBAL.ProgressPercent, AddressOf ProgressPercent
+            ChkBAL.ExecuteAssemblyBookStructure()
         Catch ex As Exception
             SendMessage($"[ERROR]:{ex.Message}")
         Finally
@@ -218,8 +217,8 @@ Partial Class MyApplication
     Private Sub SendMessage(Message As String)
         ' ASCII encoding turns non-ASCII characters, such as Spanish accents in exception text,
         ' into '?'. Messages are written with no delimiter between them.
-        Dim ptrMessage As Byte() = Encoding.ASCII.GetBytes(Message)
-        ClientStream.Write(ptrMessage, 0, ptrMessage.Length)
+        Dim messageBytes As Byte() = Encoding.ASCII.GetBytes(Message)
+        ClientStream.Write(messageBytes, 0, messageBytes.Length)
     End Sub
 
     Private Sub AccessControlUsers()

@@ -61,7 +61,7 @@ Module MOD_General
             namedPipeClientStream = New NamedPipeClientStream(Server)
             Dim zBAL As New CHK_ValidaNET_BAL
             namedPipeClientStream.Connect()
-            AddHandler zBAL.ProgressPercent, AddressOf ProgressPerce
+            AddHandler zBAL.ProgressPercent, AddressOf ProgressPercent
             zBAL.ExecuteAssemblyBookStructure()
         Catch ex As Exception
             If namedPipeClientStream IsNot Nothing AndAlso namedPipeClientStream.IsConnected Then SendMessage(String.Format("[ERROR]:{0}", ex.Message))
@@ -70,7 +70,7 @@ Module MOD_General
         End Try
     End Sub
 
-    Private Sub ProgressPerce(porcentaje As Integer)
+    Private Sub ProgressPercent(porcentaje As Integer)
         SendMessage("[PROGRESS]" & porcentaje.ToString())
     End Sub
 
