@@ -4,11 +4,11 @@ Imports LORVAVEX.PROCNASA.[GLOBAL]
 Imports LORVAVEX.PROCNASA.DataAccess
 
 ''' <summary>
-''' Reads and writes payment status history records in the book named by m_BookNamePrefix.
+''' Reads and writes payment status history records in the book named by BookName.
 ''' </summary>
 Public Class CLS_HistorialEstatusPagadoDAL
 #Region "Declaraciones"
-    Public Const m_BookNamePrefix As String = "Historial Estatus Pagado"
+    Public Const BookName As String = "Historial Estatus Pagado"
     Dim m_ConnectionString As String
 #End Region
 #Region "Propiedades"
@@ -58,7 +58,7 @@ Public Class CLS_HistorialEstatusPagadoDAL
                              ModEnums.FieldType.TextNumber))
 
             End With
-            Return InsertinBook(m_BookNamePrefix, Fields, Nothing)
+            Return InsertinBook(BookName, Fields, Nothing)
 
         Catch ex As Exception
             ' Failures reach the caller as a plain Exception carrying only the original message.
@@ -86,7 +86,7 @@ Public Class CLS_HistorialEstatusPagadoDAL
 
             ' Id, which maps to Num_Doc, selects the record to change, and the same four fields as
             ' Insert are written.
-            Return UpdateinBook(m_BookNamePrefix, Fields, Nothing, HistorialEstatusPagadoInfo.Id)
+            Return UpdateinBook(BookName, Fields, Nothing, HistorialEstatusPagadoInfo.Id)
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try
@@ -96,7 +96,7 @@ Public Class CLS_HistorialEstatusPagadoDAL
     ''' Builds one entity from a row and returns Nothing for a Nothing row. A DBNull column leaves
     ''' its property at the default, 0 or Nothing.
     ''' </summary>
-    Public Function GetentityObject(ByVal Row As DataRow) As CLS_HistorialEstatusPagadoInfo
+    Public Function GetEntityObject(ByVal Row As DataRow) As CLS_HistorialEstatusPagadoInfo
 
         Dim Result As CLS_HistorialEstatusPagadoInfo = Nothing
         If Row Is Nothing Then
@@ -107,21 +107,21 @@ Public Class CLS_HistorialEstatusPagadoDAL
 
             With Result
                 If Not IsDBNull(Row("Num_Doc")) Then
-                    .Id = (CType(Row("Num_Doc"), Integer))
+                    .Id = CType(Row("Num_Doc"), Integer)
                 End If
 
                 If Not IsDBNull(Row("Estatus")) Then
-                    .Estatus = (CType(Row("Estatus"), String))
+                    .Estatus = CType(Row("Estatus"), String)
                 End If
 
                 If Not IsDBNull(Row("UUID")) Then
-                    .UUID = (CType(Row("UUID"), String))
+                    .UUID = CType(Row("UUID"), String)
                 End If
                 If Not IsDBNull(Row("ComprobanteBookId")) Then
-                    .ComprobanteBookId = (CType(Row("ComprobanteBookId"), Integer))
+                    .ComprobanteBookId = CType(Row("ComprobanteBookId"), Integer)
                 End If
                 If Not IsDBNull(Row("ComprobanteId")) Then
-                    .ComprobanteId = (CType(Row("ComprobanteId"), Integer))
+                    .ComprobanteId = CType(Row("ComprobanteId"), Integer)
                 End If
 
             End With
@@ -133,27 +133,25 @@ Public Class CLS_HistorialEstatusPagadoDAL
         Return Result
     End Function
 
-    Public Function GetentityObject() As List(Of CLS_HistorialEstatusPagadoInfo)
+    Public Function GetEntityObject() As List(Of CLS_HistorialEstatusPagadoInfo)
 
         Dim Result As List(Of CLS_HistorialEstatusPagadoInfo) = Nothing
         Dim HeaderTableName As String
-        Dim Results As List(Of CLS_HistorialEstatusPagadoInfo)
         Dim dtResults As DataTable
 
         Try
 
             ' The physical table is looked up by book name, so the query does not depend on a
             ' fixed table name.
-            HeaderTableName = New CLS_MAESTRA().GetHeaderTableName(m_BookNamePrefix)
-            Results = New List(Of CLS_HistorialEstatusPagadoInfo)
+            HeaderTableName = New CLS_MAESTRA().GetHeaderTableName(BookName)
+            Result = New List(Of CLS_HistorialEstatusPagadoInfo)
             ' Only rows with num_doc above zero are taken. With no such rows the list is empty,
             ' not Nothing.
             dtResults = SqlHelper.ExecuteDatatable(String.Format("Select * from {0} where num_doc > 0;", HeaderTableName), ConnectionString)
 
             For Each dr As DataRow In dtResults.Rows
-                Results.Add(GetentityObject(dr))
+                Result.Add(GetEntityObject(dr))
             Next
-            Result = Results
 
         Catch ex As Exception
             Throw New Exception(ex.Message)

@@ -1,5 +1,3 @@
-Imports LORVAVEX.MINETRA.Satelites.ValidaNET.DataLayer.CLS_Client_DAL
-
 Namespace BusinessLayer
     ''' <summary>
     ''' Pass-through to CLS_Client_DAL; each method returns the DAL's DataTable unchanged, with no
@@ -8,14 +6,10 @@ Namespace BusinessLayer
     Public Class CLS_Client_BAL
         Private ClientDAL As New DataLayer.CLS_Client_DAL
         Public Function GetAllClient() As DataTable
-            Dim DT As DataTable
-            DT = ClientDAL.GetClientWelnenor()
-            Return DT
+            Return ClientDAL.GetClientWelnenor()
         End Function
         Public Function GetClientPyosabyEmailUser(ByVal EmailUser As String) As DataTable
-            Dim DT As DataTable
-            DT = ClientDAL.GetClientPyosabyEmailUser(EmailUser)
-            Return DT
+            Return ClientDAL.GetClientPyosabyEmailUser(EmailUser)
         End Function
     End Class
 End Namespace

@@ -162,9 +162,7 @@ Namespace DataLayer
                 WHERE {5}>0 AND {6}={7} AND {8}='{9}' ", "Num_Doc", "IdUser", "NameUser", "UnasSignedMail", HeaderTableName, "Num_Doc", "IdUser", UserId, "NameUser", Replace(UserNombre, "'", "''")), ConnectionString)
 
                 If dtt IsNot Nothing AndAlso dtt.Rows.Count > 0 Then
-                    Dim ObjectInfo As New CLS_AccessControl_Info
-                    ObjectInfo = GetEntityObject(dtt.Rows(0))
-                    Return ObjectInfo
+                    Return GetEntityObject(dtt.Rows(0))
                 Else
                     Return Nothing
                 End If

@@ -119,7 +119,7 @@ Namespace DataLayer
                         ' Id = 5 with ClaveDocto = "FAC" produces: num_doc = 5 and ClaveDocto =
                         ' 'FAC' and num_doc > 0.
                         If Not String.IsNullOrEmpty(sFilter.ToString) Then sFilter.Append(" and ")
-                        sFilter.Append(String.Format("num_doc > 0"))
+                        sFilter.Append("num_doc > 0")
                         ' Results stay Nothing, not an empty list, when nothing matches.
                         Dim Table As DataTable = SqlHelper.ExecuteDatatable(String.Format("Select * From {0} Where {1} Order by {2};", HeaderTableName, sFilter.ToString, "NUM_DOC"), Me.ConnectionString)
                         If Table IsNot Nothing AndAlso Table.Rows.Count > 0 Then

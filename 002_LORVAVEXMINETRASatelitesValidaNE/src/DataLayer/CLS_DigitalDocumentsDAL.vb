@@ -68,48 +68,47 @@ Public Class CLS_DigitalDocumentsDAL
         End Try
     End Function
 
-    Public Function FindBy(Additional As CLS_DigitalDocumentsInfo) As List(Of CLS_DigitalDocumentsInfo)
+    Public Function FindBy(DocumentInfo As CLS_DigitalDocumentsInfo) As List(Of CLS_DigitalDocumentsInfo)
         Try
-            If Additional IsNot Nothing Then
-                Dim Maestra As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_MAESTRA With {.ConnectionString = MyBase.ConnectionString}
+            If DocumentInfo IsNot Nothing Then
                 Dim HeaderTableName As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName(BookName)
                 If Not String.IsNullOrEmpty(HeaderTableName) Then
                     ' A fresh instance holds the default values. A field becomes a filter only
                     ' when it differs from that default, ignoring case and surrounding spaces.
-                    Dim SearchParams As New CLS_DigitalDocumentsInfo
+                    Dim objDefault As New CLS_DigitalDocumentsInfo
                     Dim strBuilder As New StringBuilder
-                    With Additional
-                        If .Id <> SearchParams.Id Then
+                    With DocumentInfo
+                        If .Id <> objDefault.Id Then
                             ' " and " is added only once a previous condition exists, so the
                             ' conditions can be added or removed in any order.
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = {1}", "NUM_DOC", .Id))
                         End If
-                        If .ClavePropietario.Trim.ToUpper <> SearchParams.ClavePropietario.Trim.ToUpper Then
+                        If .ClavePropietario.Trim.ToUpper <> objDefault.ClavePropietario.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "ClavePropietario", PROCNASA.Funciones.sqlEscape(.ClavePropietario)))
                         End If
-                        If .NoControl.Trim.ToUpper <> SearchParams.NoControl.Trim.ToUpper Then
+                        If .NoControl.Trim.ToUpper <> objDefault.NoControl.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "NoControl", PROCNASA.Funciones.sqlEscape(.NoControl)))
                         End If
-                        If .NoOrden.Trim.ToUpper <> SearchParams.NoOrden.Trim.ToUpper Then
+                        If .NoOrden.Trim.ToUpper <> objDefault.NoOrden.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "NoOrden", PROCNASA.Funciones.sqlEscape(.NoOrden)))
                         End If
-                        If .NoRemision.Trim.ToUpper <> SearchParams.NoRemision.Trim.ToUpper Then
+                        If .NoRemision.Trim.ToUpper <> objDefault.NoRemision.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "NoRemision", PROCNASA.Funciones.sqlEscape(.NoRemision)))
                         End If
-                        If .ClavePadre.Trim.ToUpper <> SearchParams.ClavePadre.Trim.ToUpper Then
+                        If .ClavePadre.Trim.ToUpper <> objDefault.ClavePadre.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "ClavePadre", PROCNASA.Funciones.sqlEscape(.ClavePadre)))
                         End If
-                        If .ClaveDocto.Trim.ToUpper <> SearchParams.ClaveDocto.Trim.ToUpper Then
+                        If .ClaveDocto.Trim.ToUpper <> objDefault.ClaveDocto.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "ClaveDocto", PROCNASA.Funciones.sqlEscape(.ClaveDocto)))
                         End If
-                        If .FileFullName.Trim.ToUpper <> SearchParams.FileFullName.Trim.ToUpper Then
+                        If .FileFullName.Trim.ToUpper <> objDefault.FileFullName.Trim.ToUpper Then
                             If Not String.IsNullOrEmpty(strBuilder.ToString.Trim) Then strBuilder.Append(" and ")
                             strBuilder.Append(String.Format("{0} = '{1}'", "FileFullName", PROCNASA.Funciones.sqlEscape(.FileFullName)))
                         End If
@@ -177,10 +176,10 @@ Public Class CLS_DigitalDocumentsDAL
         End Try
     End Function
 
-    Public Function Update(Additional As CLS_DigitalDocumentsInfo) As Integer
+    Public Function Update(DocumentInfo As CLS_DigitalDocumentsInfo) As Integer
         Try
-            If Additional IsNot Nothing Then
-                With Additional
+            If DocumentInfo IsNot Nothing Then
+                With DocumentInfo
                     Dim Fields As New List(Of LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer.CLS_FieldValues)
                     ' NUM_DOC is sent with its current Id, and the same Id identifies the row to
                     ' UpdateinBook.
@@ -251,7 +250,7 @@ Public Class CLS_DigitalDocumentsDAL
 
     Public Function AttachFile(DigitalDocumentsInfo As CLS_DigitalDocumentsInfo) As Integer
         Dim FileAttachInfo As New CoreFoundation.eBook.EntityObjects.CLS_FileAttachInfo
-        Dim BusinessLayer As New CoreFoundation.eBook.BusinessLayer.CLS_FileAttach
+        Dim FileAttachBAL As New CoreFoundation.eBook.BusinessLayer.CLS_FileAttach
         Try
             ' The attachment is keyed by this program name together with the document Id as IdSec.
             ' Both must stay the same for an existing attachment to be found and replaced.
@@ -268,7 +267,7 @@ Public Class CLS_DigitalDocumentsDAL
                         Dim ListFilesAttached As New List(Of CoreFoundation.eBook.EntityObjects.CLS_FileAttachInfo)
                         FileAttachInfo.IdSec = IdSecAdjunto
                         FileAttachInfo.ProgramSec = ProgramSec
-                        ListFilesAttached = BusinessLayer.SimpleHelpFindBy(FileAttachInfo)
+                        ListFilesAttached = FileAttachBAL.SimpleHelpFindBy(FileAttachInfo)
                         If ListFilesAttached IsNot Nothing AndAlso ListFilesAttached.Count > 0 AndAlso ListFilesAttached(0).Id > 0 Then
                             IdFileAttach = ListFilesAttached(0).Id
                         End If
@@ -292,10 +291,10 @@ Public Class CLS_DigitalDocumentsDAL
                         ' Only the first match is deleted before saving, so attaching again
                         ' replaces it instead of adding a second one.
                         If IdFileAttach > 0 Then
-                            BusinessLayer.Delete(IdFileAttach)
-                            resSave = BusinessLayer.Save(FileAttachInfo)
+                            FileAttachBAL.Delete(IdFileAttach)
+                            resSave = FileAttachBAL.Save(FileAttachInfo)
                         Else
-                            resSave = BusinessLayer.Save(FileAttachInfo)
+                            resSave = FileAttachBAL.Save(FileAttachInfo)
                         End If
 
                         If resSave >= 0 Then
@@ -315,7 +314,6 @@ Public Class CLS_DigitalDocumentsDAL
 
     Public Function GetDigitalDocumentsList(ClavePropietario As String, NoControl As String, ClavePadre As String) As DataTable
         Try
-            Dim Maestra As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_MAESTRA With {.ConnectionString = MyBase.ConnectionString}
             Dim DigitalDocumentsTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName(BookName)
             Dim DocumentosTiposTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName("Digital_DoctosTipos")
             Dim NotesTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName("Digital_Notes")
@@ -353,7 +351,6 @@ Public Class CLS_DigitalDocumentsDAL
 
     Public Function GetDigitalDocumentListByTypeDoc(ByVal ClavePropietario As String, ByVal NoControl As String, ByVal ClavePadre As String) As DataTable
         Try
-            Dim Maestra As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_MAESTRA With {.ConnectionString = MyBase.ConnectionString}
             Dim DigitalDocumentsTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName(BookName)
             Dim DocumentosTiposTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName("Digital_DoctosTipos")
 
@@ -405,12 +402,11 @@ Public Class CLS_DigitalDocumentsDAL
 
     Public Function GetDigitalDocumentListByTypeDoc(ByVal TypeDocument As String) As DataTable
         Try
-            Dim Maestra As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_MAESTRA With {.ConnectionString = MyBase.ConnectionString}
             Dim DigitalDocumentsTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName(BookName)
             Dim DocumentosTiposTable As String = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Functions.GetHeaderTableName("Digital_DoctosTipos")
 
             ' This overload always restricts to documents whose ClavePadre is this value.
-            Dim IdProgramGastosComprobar As String = "FactRecibidas"
+            Dim ClavePadre As String = "FactRecibidas"
 
             Dim SQLSTR As String = "SELECT A.[CVE_ENC],A.[CVE_BLOQ],A.[NUM_DOC],A.[FHA_ALTA],A.[FHA_CAMBIO],A.[USUARIO],A.[ULTIMOUSR],A.[ACTUALIZADO],A.[NUMDOCPADRE],A.[BLQPADRE],A.[CONT_ENC],A.[ClavePropietario],A.[NoControl],A.[NoOrden],A.[NoRemision],A.[ClaveDocto],A.[FileFullName],A.[ClavePadre],A.[Observaciones]"
             SQLSTR = SQLSTR + ",A.[IsChecked] "
@@ -420,7 +416,7 @@ Public Class CLS_DigitalDocumentsDAL
             ' The type join does not filter on ClavePadre, so a document appears once for each
             ' type row sharing its ClaveDocto.
             SQLSTR = SQLSTR & " LEFT OUTER JOIN " & DocumentosTiposTable & " B on (b.ClaveDocto = a.ClaveDocto and b.num_doc > 0)"
-            SQLSTR = SQLSTR & " WHERE a.ClavePadre = '" & IdProgramGastosComprobar & "'"
+            SQLSTR = SQLSTR & " WHERE a.ClavePadre = '" & ClavePadre & "'"
             SQLSTR = SQLSTR & " AND a.ClaveDocto = '" & Replace(TypeDocument, "'", "''") & "'"
             SQLSTR = SQLSTR + " AND a.ClaveDocto IS NOT NULL"
             SQLSTR = SQLSTR + " AND a.num_doc > 0"
@@ -439,15 +435,15 @@ Public Class CLS_DigitalDocumentsDAL
     ''' </summary>
     Public Function CreatefGetNumericValueString() As Integer
         Try
-            Dim currentStatus As String
+            Dim CreateOrAlter As String
             If PROCNASA.DataAccess.SqlHelper.StoreProcedureExists("fGetNumericValueString") Then
-                currentStatus = "ALTER FUNCTION"
+                CreateOrAlter = "ALTER FUNCTION"
             Else
-                currentStatus = "CREATE FUNCTION"
+                CreateOrAlter = "CREATE FUNCTION"
             End If
             ' When the function already exists, the script's "CREATE FUNCTION" is rewritten to
             ' "ALTER FUNCTION", so running this again updates the function instead of failing.
-            PROCNASA.DataAccess.SqlHelper.ExecuteNonQuery(My.Resources.Resources.fGetNumericValueString.Replace("CREATE FUNCTION", currentStatus), PROCNASA.GLOBAL.CONFIG.SystemConnectionString)
+            PROCNASA.DataAccess.SqlHelper.ExecuteNonQuery(My.Resources.Resources.fGetNumericValueString.Replace("CREATE FUNCTION", CreateOrAlter), PROCNASA.GLOBAL.CONFIG.SystemConnectionString)
         Catch ex As Exception
             Throw New Exception(String.Format("CLS_DigitalDocumentsDAL.CreatefGetNumericValueString: {0}", ex.Message))
         End Try

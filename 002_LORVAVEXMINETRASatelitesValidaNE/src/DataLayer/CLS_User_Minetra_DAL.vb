@@ -75,7 +75,7 @@ Namespace DataLayer
                 ' NULL IDJEFE makes the subquery NULL and the comparison unknown, so the ELSE
                 ' branch returns 0 and the user reads as not the top of the hierarchy. If the id
                 ' matched more than one row, the subquery would raise an error.
-                strSQL.AppendFormat(String.Format(" If (select IDJEFE from dbtabpass WHERE id={0})=0", Id))
+                strSQL.AppendFormat(" If (select IDJEFE from dbtabpass WHERE id={0})=0", Id)
                 strSQL.AppendFormat(" BEGIN")
                 strSQL.AppendFormat(" SELECT 1")
                 strSQL.AppendFormat(" END")

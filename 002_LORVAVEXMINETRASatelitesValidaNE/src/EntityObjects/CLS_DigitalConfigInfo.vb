@@ -5,7 +5,7 @@ Public Class CLS_DigitalConfigInfo
     Property DirectorioEntrada As String
     Property FileExtension As String
 
-    Public Class FieldName
+    Public Class FieldNames
         Public Const Id As String = "num_doc"
         ''' <summary>
         ''' The column is named DirectorioEntra, shorter than the property name.

@@ -10,7 +10,7 @@ Public Class CLS_DigitalDoctosTiposInfo
     Property Descripcion As String = ""
     Property CveEquivalencia_ERP As String = ""
 
-    Public Class FieldName
+    Public Class FieldNames
         Public Const Id As String = "num_doc"
         Public Const ClavePadre As String = "ClavePadre"
         Public Const ClaveDocto As String = "ClaveDocto"

@@ -107,29 +107,29 @@ Namespace BusinessLayer.AssemblyStructures
 
 #Region "Book Digitalizacion Configuracion"
         ''' <summary>
-        ''' The parameter shadows the class field of the same name, so the structure uses whatever
-        ''' name the caller passes, not necessarily the one set in the constructor.
+        ''' The structure uses whatever name the caller passes, not necessarily the one set in the
+        ''' constructor.
         ''' </summary>
-        Public Function GetDigitalConfiguracionBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
+        Public Function GetDigitalConfiguracionBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
 
                 'DECLARA STRING QUE AYUDA A LLENAR EL BOOK ESTRUCTURE
                 Dim strDescription As String = "Book para almacenar configuracion de Digitalizador."
 
                 'Configura el BOOK
-                Dim Digital_ConfigBook As New CLS_BookInfo
+                Dim DigitalConfigBook As New CLS_BookInfo
                 ' Folio numbering for a new book starts at 1, with the current folio equal to the
                 ' initial one.
-                Digital_ConfigBook.ActualFolio = 1
-                Digital_ConfigBook.InitialFolio = 1
+                DigitalConfigBook.ActualFolio = 1
+                DigitalConfigBook.InitialFolio = 1
                 ' This reads the global current user. If gUsuario is Nothing, the resulting
                 ' NullReferenceException is caught below and rethrown with this method's prefix.
-                Digital_ConfigBook.LastUser = gUsuario.Login
-                Digital_ConfigBook.Name = "DIGITAL_Config"
-                Digital_ConfigBook.Description = "Digitalizador Configuracion"
-                Digital_ConfigBook.Status = CLS_BookInfo.eStatus.Activo
-                Digital_ConfigBook.IsForModule = True
-                Digital_ConfigBook.ModuleName = My.Resources.AssemblyName
+                DigitalConfigBook.LastUser = gUsuario.Login
+                DigitalConfigBook.Name = "DIGITAL_Config"
+                DigitalConfigBook.Description = "Digitalizador Configuracion"
+                DigitalConfigBook.Status = CLS_BookInfo.eStatus.Activo
+                DigitalConfigBook.IsForModule = True
+                DigitalConfigBook.ModuleName = My.Resources.AssemblyName
 
                 'DECLARA EL TEMPLATE (CAMPOS) DEL BOOK
                 Dim DigitalConfigTemplateFields As New CLS_Template_Field_Collection
@@ -176,14 +176,14 @@ Namespace BusinessLayer.AssemblyStructures
                 Dim DigitalConfigTemplate As New CLS_Template
                 ' Each template is described by its book's Name, so renaming a book also changes
                 ' its template's description.
-                DigitalConfigTemplate.Description = Digital_ConfigBook.Name
+                DigitalConfigTemplate.Description = DigitalConfigBook.Name
                 DigitalConfigTemplate.Fields = DigitalConfigTemplateFields
                 ' All five templates share TemplateVersion, so changing that constant changes the
                 ' version stamped on every book built here.
                 DigitalConfigTemplate.Version = TemplateVersion
 
                 ' RETORNA LA NUEVA ESTRUCTURA DEL BOOK
-                Return New CLS_BookStructure(_AssemblyName, Digital_ConfigBook, strDescription, DigitalConfigTemplate)
+                Return New CLS_BookStructure(AssemblyName, DigitalConfigBook, strDescription, DigitalConfigTemplate)
 
             Catch ex As Exception
                 Throw New Exception("Digital.GetDigitalConfigBookStructure: " & ex.Message)
@@ -197,7 +197,7 @@ Namespace BusinessLayer.AssemblyStructures
         ''' Builds the parent-documents book. Both of its fields are mandatory: a 50-length CLAVE
         ''' field and a 500-length text description.
         ''' </summary>
-        Public Function GetDocumentosPadreBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
+        Public Function GetDocumentosPadreBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
 
                 'DECLARA STRING QUE AYUDA A LLENAR EL BOOK ESTRUCTURE
@@ -263,7 +263,7 @@ Namespace BusinessLayer.AssemblyStructures
                 DigitalDoctosPadreTemplate.Version = TemplateVersion
 
                 ' RETORNA LA NUEVA ESTRUCTURA DEL BOOK
-                Return New CLS_BookStructure(_AssemblyName, DigitalDoctosPadreBook, BOOK_DESCRIPTION, DigitalDoctosPadreTemplate)
+                Return New CLS_BookStructure(AssemblyName, DigitalDoctosPadreBook, BOOK_DESCRIPTION, DigitalDoctosPadreTemplate)
 
             Catch ex As Exception
                 Throw New Exception("Digital.GetDocumentosPadreBookStructure: " & ex.Message)
@@ -277,7 +277,7 @@ Namespace BusinessLayer.AssemblyStructures
         ''' Builds the document-types book with four mandatory fields stacked at Y 0, 20, 40 and 60,
         ''' and TabIndex 0, 10, 20 and 30.
         ''' </summary>
-        Public Function GetTipoDocumentosBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
+        Public Function GetTipoDocumentosBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
 
                 'DECLARA STRING QUE AYUDA A LLENAR EL BOOK ESTRUCTURE
@@ -376,7 +376,7 @@ Namespace BusinessLayer.AssemblyStructures
                 DigitalDoctosTemplate.Version = TemplateVersion
 
                 ' RETORNA LA NUEVA ESTRUCTURA DEL BOOK
-                Return New CLS_BookStructure(_AssemblyName, DigitalTipoDoctosBook, BOOK_DESCRIPTION, DigitalDoctosTemplate)
+                Return New CLS_BookStructure(AssemblyName, DigitalTipoDoctosBook, BOOK_DESCRIPTION, DigitalDoctosTemplate)
 
             Catch ex As Exception
                 Throw New Exception("Digital.GetTipoDocumentosBookStructure: " & ex.Message)
@@ -390,7 +390,7 @@ Namespace BusinessLayer.AssemblyStructures
         ''' Builds the documents book. All seven fields are mandatory, stacked from Y 0 to Y 120 in
         ''' steps of 20. The TabIndex values run 0, 5, 10, 15, 20, 30, 40, 50.
         ''' </summary>
-        Public Function GetDigitalDocumentosBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
+        Public Function GetDigitalDocumentosBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
 
                 'DECLARA STRING QUE AYUDA A LLENAR EL BOOK ESTRUCTURE
@@ -560,7 +560,7 @@ Namespace BusinessLayer.AssemblyStructures
                 DigitalDocumentosTemplate.Version = TemplateVersion
 
                 ' RETORNA LA NUEVA ESTRUCTURA DEL BOOK
-                Return New CLS_BookStructure(_AssemblyName, DigitalDocumentosBook, BOOK_DESCRIPTION, DigitalDocumentosTemplate)
+                Return New CLS_BookStructure(AssemblyName, DigitalDocumentosBook, BOOK_DESCRIPTION, DigitalDocumentosTemplate)
 
             Catch ex As Exception
                 Throw New Exception("Digital.GetDigitalDocumentosBookStructure: " & ex.Message)
@@ -573,7 +573,7 @@ Namespace BusinessLayer.AssemblyStructures
         ''' <summary>
         ''' Builds the notes book, tied to the module like the other four books.
         ''' </summary>
-        Public Function GetNotasObservacionesBookStructure(ByVal _AssemblyName As String) As CLS_BookStructure
+        Public Function GetNotasObservacionesBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
                 ' The inner handler adds this method's prefix. The outer handler only rethrows
                 ' what the inner one raised, so callers see a single prefixed message.
@@ -676,7 +676,7 @@ Namespace BusinessLayer.AssemblyStructures
                     DigitalNotasTemplate.Version = TemplateVersion
 
                     ' RETORNA LA NUEVA ESTRUCTURA DEL BOOK
-                    Return New CLS_BookStructure(_AssemblyName, DigitalNotasBook, BOOK_DESCRIPTION, DigitalNotasTemplate)
+                    Return New CLS_BookStructure(AssemblyName, DigitalNotasBook, BOOK_DESCRIPTION, DigitalNotasTemplate)
                 Catch ex As Exception
                     Throw New Exception("Digital.GetNotasObservacionesBookStructure: " & ex.Message)
                 End Try
@@ -703,7 +703,7 @@ Namespace BusinessLayer.AssemblyStructures
                 'Obtiene el nombre fisico de la tabla. Pasa un Book o el nombre de la tabla
                 Dim TableArchivoNombre = objMaestra.GetHeaderTableName("Digital_Documentos")
                 'Nombre de la tabla como literal SQL
-                Dim TableArchivoLiteral = Convert.ToString(TableArchivoNombre).Replace("'", "''")
+                Dim TableArchivoLiteral = TableArchivoNombre.Replace("'", "''")
 
                 ' The table name appears in two forms. The escaped copy goes inside the quoted
                 ' table_name comparison, where a quote in the name must be doubled (a name ab'c

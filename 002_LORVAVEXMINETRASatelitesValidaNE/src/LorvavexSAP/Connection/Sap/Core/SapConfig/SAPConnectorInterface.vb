@@ -2,7 +2,6 @@ Imports System.Data
 Imports System.Runtime.InteropServices
 Imports LORVAVEX.MINETRA.Satelites.ValidaNET.BusinessLayer
 Imports LORVAVEX.MINETRA.Satelites.ValidaNET.EntityObjects
-Imports LORVAVEX.MINETRA.Satelites.ValidaNET.LorvavexSAP.Connection.Sap.Core.SapConfig
 Imports LORVAVEX.MINETRA.Satelites.ValidaNET.TestConnectionSAP.Utils
 Imports SAP.Middleware.Connector
 
@@ -43,7 +42,6 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
     End Function
 
     Public Function ConnectionSAP(ByVal Parameters As IDictionary(Of String, Object), ByVal ParamResponseSap As IList(Of String)) As IDictionary(Of String, Object)
-      Dim Msg As String = String.Empty
       Try
         Dim configBal As New CLS_SAPConfiguration_BAL()
         ' The SAP settings always come from the configuration row with id 1.
@@ -135,21 +133,21 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
     Public Function ConnectionWelnenor(ByVal parameters As IDictionary(Of String, Object), ByVal ParamResponseSap As IList(Of String)) As IDictionary(Of String, Object)
       Dim res = New Dictionary(Of String, Object)
       Try
-        Dim resLorvavex = ConnectionSAP(parameters, ParamResponseSap)
-        If resLorvavex IsNot Nothing Then
-          If resLorvavex.ContainsKey("DATASET") Then
-            Dim dsresp = DirectCast(resLorvavex("DATASET"), DataSet)
-            If dsresp IsNot Nothing Then
+        Dim SapResult = ConnectionSAP(parameters, ParamResponseSap)
+        If SapResult IsNot Nothing Then
+          If SapResult.ContainsKey("DATASET") Then
+            Dim LogSet = DirectCast(SapResult("DATASET"), DataSet)
+            If LogSet IsNot Nothing Then
               UtilApp.WriteTxtFile("Se obtuvo el LOG:")
-              For Each srow As DataTable In dsresp.Tables
-                UtilApp.WriteTxtFile("Tabla:" & srow.TableName)
+              For Each LogTable As DataTable In LogSet.Tables
+                UtilApp.WriteTxtFile("Tabla:" & LogTable.TableName)
                 ' An empty LOG table gives no MENSAJE; the export values still come back.
-                If srow.Rows.Count = 0 Then Continue For
-                For i As Integer = 0 To srow.Columns.Count - 1
+                If LogTable.Rows.Count = 0 Then Continue For
+                For i As Integer = 0 To LogTable.Columns.Count - 1
                   ' Only the first column of the first row of each table is read, and the Exit For
                   ' stops after that one column.
-                  res.Add("MENSAJE", srow.Rows(0)(srow.Columns(i)).ToString())
-                  UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", srow.Columns(i).ToString(), srow.Rows(0)(srow.Columns(i)).ToString()))
+                  res.Add("MENSAJE", LogTable.Rows(0)(LogTable.Columns(i)).ToString())
+                  UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", LogTable.Columns(i).ToString(), LogTable.Rows(0)(LogTable.Columns(i)).ToString()))
                   Exit For
                 Next
               Next
@@ -157,7 +155,7 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
           End If
           If res IsNot Nothing Then
             UtilApp.WriteTxtFile("Se obtuvieron los parámetros:")
-            For Each pair As KeyValuePair(Of String, Object) In resLorvavex
+            For Each pair As KeyValuePair(Of String, Object) In SapResult
               If pair.Key <> "DATASET" Then
                 ' A response parameter named MENSAJE would collide with the key added above. Add
                 ' then throws, and the call ends with ERROR.
@@ -166,9 +164,9 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
               End If
             Next
 
-            ' The test uses the copy in res, which holds the same value as resLorvavex. An ER
+            ' The test uses the copy in res, which holds the same value as SapResult. An ER
             ' status is only logged and does not become an ERROR entry.
-            If resLorvavex.ContainsKey("ESTATUS") AndAlso res("ESTATUS").Trim = "ER" Then
+            If SapResult.ContainsKey("ESTATUS") AndAlso res("ESTATUS").Trim = "ER" Then
               UtilApp.WriteTxtFile(String.Format("Error ERP: {0}", res("MENSAJE")))
             End If
           End If
@@ -182,7 +180,7 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
 
     Public Function Connection(ByVal parameters As IDictionary(Of String, Object), ByVal ParamResponseSap As IList(Of String)) As IDictionary(Of String, Object)
       Dim Msg As String = String.Empty
-      Dim returno As String
+      Dim LogMessage As String
       Try
         Dim configBal As New CLS_SAPConfiguration_BAL()
         Dim configInfo As CLS_SAPConfiguration_Info = configBal.GetEntityObject(1)
@@ -215,12 +213,12 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
             UtilApp.WriteTxtFile("Petición exitosa al método: " & FunctionName)
             If LogSAP IsNot Nothing Then
               UtilApp.WriteTxtFile("Se obtuvo el LOG:")
-              For Each row As DataTable In LogSAP.Tables
-                UtilApp.WriteTxtFile("Tabla:" & row.TableName)
-                If row.Rows.Count = 0 Then Continue For
-                For i As Integer = 0 To row.Columns.Count - 1
-                  returno = row.Rows(0)(row.Columns(i)).ToString
-                  UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", row.Columns(i).ToString(), row.Rows(0)(row.Columns(i)).ToString()))
+              For Each LogTable As DataTable In LogSAP.Tables
+                UtilApp.WriteTxtFile("Tabla:" & LogTable.TableName)
+                If LogTable.Rows.Count = 0 Then Continue For
+                For i As Integer = 0 To LogTable.Columns.Count - 1
+                  LogMessage = LogTable.Rows(0)(LogTable.Columns(i)).ToString
+                  UtilApp.WriteTxtFile(String.Format("Column: {0}, Value:{1}", LogTable.Columns(i).ToString(), LogTable.Rows(0)(LogTable.Columns(i)).ToString()))
                   Exit For
                 Next
               Next
@@ -236,10 +234,10 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
                 ' If ESTATUS was not named in ParamResponseSap, this lookup throws
                 ' KeyNotFoundException. That exception is caught below, and only Msg keeps it.
                 If ReturnValue("ESTATUS").Trim = "ER" Then
-                  UtilApp.WriteTxtFile(String.Format("Error ERP: {0}", returno))
+                  UtilApp.WriteTxtFile(String.Format("Error ERP: {0}", LogMessage))
                   ' This throw is caught by the catch just below, which only logs it. Callers see
                   ' the ERP error only through ESTATUS and MENSAJE.
-                  Throw New Exception(returno)
+                  Throw New Exception(LogMessage)
                 End If
               End If
             Catch ex As Exception
@@ -253,7 +251,7 @@ Namespace LorvavexSAP.Connection.Sap.Core.SapConfig
           End Try
           ' MENSAJE holds the first column of the first row of the last table read, or Nothing if
           ' there was no log.
-          ReturnValue.Add("MENSAJE", returno)
+          ReturnValue.Add("MENSAJE", LogMessage)
           Return ReturnValue
         Catch ex As RfcAbapException
           UtilApp.WriteTxtFile("ex.AbapMessageNumber: " & ex.AbapMessageNumber)
